@@ -1,0 +1,97 @@
+Imports System.IO.Ports
+Imports PLoader
+Imports PLoader.Module1
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class PLoaderTests
+    Private Shared ReadOnly Katalog As String = IO.Path.GetDirectoryName(GetType(PLoaderTests).Assembly.Location)
+    Private Shared ReadOnly StandIn As String = IO.Path.Combine(Katalog, "../../../../../stubs/BaseStation/bin/Debug/net48/BaseStation.exe")
+
+    ' The other end of a socat pair, as the base station sees it.
+    Private Shared Function OtworzBaze(ByVal sciezka As String) As SerialPort
+        Dim port As New SerialPort(sciezka, 38400, Parity.None, 8, StopBits.One)
+        port.Open()
+        Return port
+    End Function
+
+    Private Shared Function Ramka(ByVal adres As Byte, ByVal polecenie As Byte, ByVal dane() As Byte, ByVal przesuniecie_sumy As Integer) As Byte()
+        Dim r As New List(Of Byte) From {&HAA, adres, polecenie, CByte(dane.Length \ 256), CByte(dane.Length Mod 256)}
+        r.AddRange(dane)
+        r.Add(CByte((r.Skip(1).Sum(Function(b) CInt(b)) + przesuniecie_sumy) And &HFF))
+        Return r.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Form1_wgrywa_obraz_do_bazy_podlaczonej_po_starcie()
+        Dim plik = IO.Path.GetTempFileName()
+        Dim f = PLoader.My.MyProject.Forms.Form1
+        f.Show()
+        Assert.Equal("Please connect base station with USB.", f.Label4.Text)
+        Dim socat = Para("/dev/ttyUSB61", "/tmp/test-ploader-baza")
+        Dim baza = Process.Start(New ProcessStartInfo("mono", """" & StandIn & """ firmware /tmp/test-ploader-baza """ & plik & """") With {.UseShellExecute = False})
+        Try
+            Assert.True(Czekaj(Function() f.IsDisposed, 60), "Form1 did not finish: " & String.Join(" | ", Komunikaty))
+            Assert.True(JestKomunikat("Upgraded successfully"))
+            Czekaj(Function() New IO.FileInfo(plik).Length > 0, 5)
+            Dim obraz = PLoader.My.Resources.main
+            Dim odebrany = IO.File.ReadAllBytes(plik)
+            Assert.Equal((ilosc_stron + 1) * 256, odebrany.Length)
+            Assert.Equal(obraz, odebrany.Take(obraz.Length).ToArray())
+            Assert.All(odebrany.Skip(obraz.Length + 1).Take(ilosc_stron * 256 - obraz.Length), Sub(b) Assert.Equal(255, CInt(b)))
+        Finally
+            Zakoncz(baza) : Zakoncz(socat)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Odpowiedz_z_zla_suma_lub_innym_adresem_nie_jest_odpowiedzia()
+        Dim socat = Para("/tmp/test-ploader-pc", "/tmp/test-ploader-drugi")
+        Dim baza = OtworzBaze("/tmp/test-ploader-drugi")
+        Try
+            rs_port_new.PortName = "/tmp/test-ploader-pc"
+            rs_port_new.Open()
+            rs.adres = 0
+            ' A wrong checksum, another address, then a good frame.
+            For Each przypadek In {Tuple.Create(Ramka(0, 252, {7}, 1), False), Tuple.Create(Ramka(3, 252, {7}, 0), False), Tuple.Create(Ramka(0, 252, {7}, 0), True)}
+                jest_odpowiedz = False
+                wersja_bootloadera = 0
+                baza.Write(przypadek.Item1, 0, przypadek.Item1.Length)
+                rs.odbierz_ramke()
+                Assert.Equal(przypadek.Item2, jest_odpowiedz)
+            Next
+            Assert.Equal(7, CInt(wersja_bootloadera))
+            Assert.Equal(252, CInt(potwierdzenie))
+        Finally
+            rs_port_new.Close() : baza.Close() : Zakoncz(socat)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Baza_ktora_nie_odpowiada_konczy_sie_komunikatem_No_connection()
+        Dim f As New Form1
+        f.Show()
+        Dim socat = Para("/dev/ttyUSB62", "/tmp/test-ploader-cicha")
+        Try
+            Assert.True(Czekaj(Function() JestKomunikat("No connection !Try again."), 20), String.Join(" | ", Komunikaty))
+        Finally
+            f.Close() : rs_port_new.Close() : Zakoncz(socat)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Port_ktory_znika_ustawia_rs_problem()
+        Dim socat = Para("/tmp/test-ploader-znika", "/tmp/test-ploader-znika2")
+        rs_port_new.PortName = "/tmp/test-ploader-znika"
+        rs_port_new.Open()
+        rs_problem = False
+        Zakoncz(socat)
+        Try
+            rs.wyslij_polecenie_odczytu_wersji_biosu()
+            rs.odbierz_ramke()
+            Assert.True(rs_problem)
+        Finally
+            Try : rs_port_new.Close() : Catch : End Try
+        End Try
+    End Sub
+End Class

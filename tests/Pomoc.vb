@@ -1,0 +1,49 @@
+' Shared by both programs' tests: pumps the WinForms loop, answers message boxes, and makes
+' socat pairs of pseudo-terminals that the programs see as serial ports.
+Imports System.Windows.Forms
+
+Public Module Pomoc
+    ''' <summary>Texts of the message boxes answered so far.</summary>
+    Public Komunikaty As New List(Of String)
+    ''' <summary>The button pressed in the next message boxes (a person presses Enter).</summary>
+    Public Odpowiedz As String = "OK"
+    Private WithEvents zamykacz As Timer
+
+    Public Function Czekaj(ByVal warunek As Func(Of Boolean), Optional ByVal sekundy As Double = 10) As Boolean
+        If zamykacz Is Nothing Then zamykacz = New Timer With {.Interval = 100, .Enabled = True}
+        Dim koniec = Date.Now.AddSeconds(sekundy)
+        Do
+            Application.DoEvents()
+            If warunek() Then Return True
+            Threading.Thread.Sleep(10)
+        Loop While Date.Now < koniec
+        Return False
+    End Function
+
+    Public Function JestKomunikat(ByVal tekst As String) As Boolean
+        Return Komunikaty.Exists(Function(k) k.Contains(tekst))
+    End Function
+
+    Private Sub zamykacz_Tick(sender As Object, e As EventArgs) Handles zamykacz.Tick
+        For Each okno As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not okno.GetType().Name.Contains("MessageBox") Then Continue For
+            Dim tekst = okno.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Komunikaty.Add(okno.Text & ": " & CStr(tekst?.GetValue(okno)))
+            Dim przyciski = okno.Controls.OfType(Of Button)().ToList()
+            Dim przycisk = przyciski.FirstOrDefault(Function(b) b.Text.Replace("&", "") = Odpowiedz)
+            If przycisk Is Nothing Then przycisk = przyciski.First()
+            przycisk.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Starts socat with a pair of ptys linked at the two paths, and waits for both links.</summary>
+    Public Function Para(ByVal port As String, ByVal drugi_koniec As String) As Process
+        Dim socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & port & " pty,raw,echo=0,link=" & drugi_koniec) With {.UseShellExecute = False})
+        Czekaj(Function() IO.File.Exists(port) AndAlso IO.File.Exists(drugi_koniec), 5)
+        Return socat
+    End Function
+
+    Public Sub Zakoncz(ByVal proces As Process)
+        If proces IsNot Nothing AndAlso Not proces.HasExited Then proces.Kill() : proces.WaitForExit()
+    End Sub
+End Module
