@@ -45,5 +45,51 @@ Public Module Pomoc
 
     Public Sub Zakoncz(ByVal proces As Process)
         If proces IsNot Nothing AndAlso Not proces.HasExited Then proces.Kill() : proces.WaitForExit()
+        ' A killed socat leaves its links behind.
+        For Each czesc In proces.StartInfo.Arguments.Split(" "c).Where(Function(c) c.Contains("link="))
+            IO.File.Delete(czesc.Substring(czesc.IndexOf("link=") + 5))
+        Next
     End Sub
 End Module
+
+''' <summary>
+''' The base-station stand-in plugged in on port: a socat pair, the stand-in listening on one end,
+''' and only then the other end linked as port, as a base appears when it is plugged in.
+''' </summary>
+Public Class StandIn
+    Implements IDisposable
+    Private ReadOnly wyjscie As New Text.StringBuilder
+    Private ReadOnly socat, proces As Process
+    Private ReadOnly port As String
+
+    Public Sub New(ByVal port As String, ByVal strona As String, Optional ByVal argumenty As String = "")
+        Me.port = port
+        Dim nazwa = "/tmp/test-baza-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        socat = Para(nazwa & "-pc", nazwa)
+        Dim exe = IO.Path.Combine(IO.Path.GetDirectoryName(New Uri(GetType(StandIn).Assembly.CodeBase).LocalPath), "../../../../../stubs/BaseStation/bin/Debug/net48/BaseStation.exe")
+        proces = New Process With {.StartInfo = New ProcessStartInfo("mono", String.Join(" ", exe, strona, nazwa, argumenty)) With {.UseShellExecute = False, .RedirectStandardOutput = True}}
+        AddHandler proces.OutputDataReceived, Sub(s, e) Dopisz(e.Data)
+        proces.Start()
+        proces.BeginOutputReadLine()
+        Czekaj(Function() Konsola().Contains("base station on"), 10)
+        Process.Start("bash", "-c ""ln -sfn $(readlink " & nazwa & "-pc) " & port & """").WaitForExit()
+    End Sub
+
+    Private Sub Dopisz(ByVal linia As String)
+        SyncLock wyjscie
+            wyjscie.AppendLine(linia)
+        End SyncLock
+    End Sub
+
+    ''' <summary>What the stand-in has said on its console so far.</summary>
+    Public Function Konsola() As String
+        SyncLock wyjscie
+            Return wyjscie.ToString()
+        End SyncLock
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Zakoncz(proces) : Zakoncz(socat)
+        IO.File.Delete(port)
+    End Sub
+End Class

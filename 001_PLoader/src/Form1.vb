@@ -87,7 +87,7 @@ Public Class Form1
 
         ' Fills the tail of the last page with 255 so every page sent holds 256 defined bytes.
         If (reszta_z_dzielenie > i) Then
-            For bufor As Integer = i + 1 To reszta_z_dzielenie
+            For bufor As Integer = i To reszta_z_dzielenie + 255
                 bajty(bufor) = 255
             Next
         End If

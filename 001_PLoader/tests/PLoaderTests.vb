@@ -5,9 +5,6 @@ Imports PLoader.Module1
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class PLoaderTests
-    Private Shared ReadOnly Katalog As String = IO.Path.GetDirectoryName(GetType(PLoaderTests).Assembly.Location)
-    Private Shared ReadOnly StandIn As String = IO.Path.Combine(Katalog, "../../../../../stubs/BaseStation/bin/Debug/net48/BaseStation.exe")
-
     ' The other end of a socat pair, as the base station sees it.
     Private Shared Function OtworzBaze(ByVal sciezka As String) As SerialPort
         Dim port As New SerialPort(sciezka, 38400, Parity.None, 8, StopBits.One)
@@ -28,20 +25,19 @@ Public Class PLoaderTests
         Dim f = PLoader.My.MyProject.Forms.Form1
         f.Show()
         Assert.Equal("Please connect base station with USB.", f.Label4.Text)
-        Dim socat = Para("/dev/ttyUSB61", "/tmp/test-ploader-baza")
-        Dim baza = Process.Start(New ProcessStartInfo("mono", """" & StandIn & """ firmware /tmp/test-ploader-baza """ & plik & """") With {.UseShellExecute = False})
-        Try
-            Assert.True(Czekaj(Function() f.IsDisposed, 60), "Form1 did not finish: " & String.Join(" | ", Komunikaty))
-            Assert.True(JestKomunikat("Upgraded successfully"))
-            Czekaj(Function() New IO.FileInfo(plik).Length > 0, 5)
-            Dim obraz = PLoader.My.Resources.main
-            Dim odebrany = IO.File.ReadAllBytes(plik)
-            Assert.Equal((ilosc_stron + 1) * 256, odebrany.Length)
-            Assert.Equal(obraz, odebrany.Take(obraz.Length).ToArray())
-            Assert.All(odebrany.Skip(obraz.Length + 1).Take(ilosc_stron * 256 - obraz.Length), Sub(b) Assert.Equal(255, CInt(b)))
-        Finally
-            Zakoncz(baza) : Zakoncz(socat)
-        End Try
+        Using baza As New StandIn("/dev/ttyUSB61", "firmware", plik)
+            Try
+                Assert.True(Czekaj(Function() f.IsDisposed, 60), "Form1 did not finish: " & String.Join(" | ", Komunikaty))
+                Assert.True(JestKomunikat("Upgraded successfully"))
+                Czekaj(Function() baza.Konsola().Contains("image written"), 5)
+            Finally
+                f.Close() : rs_port_new.Close()
+            End Try
+        End Using
+        Dim obraz = PLoader.My.Resources.main
+        Dim odebrany = IO.File.ReadAllBytes(plik)
+        Assert.Equal((ilosc_stron + 1) * 256, odebrany.Length)
+        Assert.Equal(obraz.Concat(Enumerable.Repeat(CByte(255), odebrany.Length - obraz.Length)), odebrany)
     End Sub
 
     <Fact>
