@@ -3,14 +3,28 @@
 Imports System.Windows.Forms
 
 Public Module Pomoc
-    ''' <summary>Texts of the message boxes answered so far.</summary>
-    Public Komunikaty As New List(Of String)
+    Private ReadOnly komunikaty_ As New List(Of String)
     ''' <summary>The button pressed in the next message boxes (a person presses Enter).</summary>
     Public Odpowiedz As String = "OK"
-    Private WithEvents zamykacz As Timer
+    ' Timers tick on the thread that made them, and a test may run on another thread than the last.
+    <ThreadStatic> Private zamykacz As Timer
+
+    ''' <summary>Texts of the message boxes answered so far; from here on, on this thread too.</summary>
+    Public ReadOnly Property Komunikaty As List(Of String)
+        Get
+            If zamykacz Is Nothing Then
+                zamykacz = New Timer With {.Interval = 100, .Enabled = True}
+                AddHandler zamykacz.Tick, AddressOf zamykacz_Tick
+            End If
+            Return komunikaty_
+        End Get
+    End Property
+
+    ''' <summary>What the test does, at each tick, with each other open window (its modal dialogs).</summary>
+    Public Obsluga As Action(Of Form)
 
     Public Function Czekaj(ByVal warunek As Func(Of Boolean), Optional ByVal sekundy As Double = 10) As Boolean
-        If zamykacz Is Nothing Then zamykacz = New Timer With {.Interval = 100, .Enabled = True}
+        Dim przygotowane = Komunikaty
         Dim koniec = Date.Now.AddSeconds(sekundy)
         Do
             Application.DoEvents()
@@ -24,9 +38,12 @@ Public Module Pomoc
         Return Komunikaty.Exists(Function(k) k.Contains(tekst))
     End Function
 
-    Private Sub zamykacz_Tick(sender As Object, e As EventArgs) Handles zamykacz.Tick
+    Private Sub zamykacz_Tick(sender As Object, e As EventArgs)
         For Each okno As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not okno.GetType().Name.Contains("MessageBox") Then Continue For
+            If Not okno.GetType().Name.Contains("MessageBox") Then
+                If Obsluga IsNot Nothing Then Obsluga(okno)
+                Continue For
+            End If
             Dim tekst = okno.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Komunikaty.Add(okno.Text & ": " & CStr(tekst?.GetValue(okno)))
             Dim przyciski = okno.Controls.OfType(Of Button)().ToList()

@@ -678,6 +678,227 @@ Partial Public Class Form1
         com_otwarty = False
     End Sub
 
+    ''' <summary>
+    ''' Hides what needs an open port, the controls that connect enables.
+    ''' </summary>
+    Private Sub ukryj_buttony_dla_disconnect()
+        Button33.Visible = False
+        Button56.Visible = False
+        Button96.Visible = False
+        Button97.Visible = False
+        GroupBox2.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Hides what needs a base with a compatible version: download, settings, erase and specials.
+    ''' Timer8 shows them again once the base has answered with zgodna_wersja_bazy.
+    ''' </summary>
+    Private Sub ukryj_buttony_dla_niezgodnej_wersji()
+        Button33.Visible = False
+        Button97.Visible = False
+        Button7.Visible = False
+        Button2.Visible = False
+        Button38.Visible = False
+        Button69.Visible = False
+        Button32.Visible = False
+        Button56.Visible = False
+        specials_widoczne = False
+        odswierz_specials()
+    End Sub
+
+    ''' <summary>
+    ''' Arms the version check: updateTextBox starts Timer8 at the base's next "?" status.
+    ''' </summary>
+    Private Sub sprawdzamy_zgodnosc_wersji_oprogramowania()
+        odczytana_wersja_bazy = ""
+        wersja_zgodna = False
+        trzeba_sprawdzic_zgodnosc = True
+        Label24.ForeColor = Color.Black
+        Label24.Text = "Waiting for the base station..."
+    End Sub
+
+    ''' <summary>
+    ''' Reads the version after "vBASE" (e.g. "vBASE 2018.12.07") and records whether it is
+    ''' zgodna_wersja_bazy. A chunk without the version yet leaves both as they were.
+    ''' </summary>
+    Private Sub zbadaj_zgodnosc_wersji(ByVal dane As String)
+        Dim wersja As System.Text.RegularExpressions.Match
+        wersja = System.Text.RegularExpressions.Regex.Match(dane, "vBASE\s*([0-9.]+)")
+        If wersja.Success Then
+            odczytana_wersja_bazy = wersja.Groups(1).Value
+            wersja_zgodna = (odczytana_wersja_bazy = zgodna_wersja_bazy)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Waits up to 3 seconds for the base's ready status "?". Meanwhile updateTextBox leaves the
+    ''' port alone, and what is read here is dropped.
+    ''' </summary>
+    Private Function czekaj_na_gotowosc_bazy() As Boolean
+        Dim gotowa As Boolean = False
+        Dim koniec As Date = Now.AddSeconds(3)
+
+        czekamy_na_gotowosc_bazy = True
+        Try
+            Do While Now < koniec
+                If serialPort.BytesToRead > 0 AndAlso serialPort.ReadExisting().Contains("?") Then
+                    gotowa = True
+                    Exit Do
+                End If
+                System.Threading.Thread.Sleep(50)
+            Loop
+        Catch ex As Exception
+        End Try
+        czekamy_na_gotowosc_bazy = False
+
+        Return gotowa
+    End Function
+
+    Private Sub PlayTelemetrySound()
+        System.Media.SystemSounds.Asterisk.Play()
+    End Sub
+
+    Private Sub PlayTransmissionSound()
+        System.Media.SystemSounds.Exclamation.Play()
+    End Sub
+
+    ''' <summary>
+    ''' The version check that updateTextBox starts at the base's first "?". Phase 0 asks for the
+    ''' version with "v", phase 1 (a tick later) looks at what zbadaj_zgodnosc_wersji read. Without
+    ''' an answer it asks again, three times at most, then stops itself and says the result in
+    ''' Label24.
+    ''' </summary>
+    Private Sub Timer8_Tick(sender As System.Object, e As System.EventArgs) Handles Timer8.Tick
+
+        If faza_badania_zgodnosci_wersji = 0 Then
+            faza_badania_zgodnosci_wersji = 1
+            wyslij_polecenie("v")
+            Exit Sub
+        End If
+
+        If odczytana_wersja_bazy = "" Then
+            zliczone_braki_zgodnosci_wersji += 1
+            If zliczone_braki_zgodnosci_wersji < 3 Then
+                faza_badania_zgodnosci_wersji = 0
+                Exit Sub
+            End If
+        End If
+
+        Timer8.Enabled = False
+        faza_badania_zgodnosci_wersji = 0
+
+        If wersja_zgodna Then
+            ' What ukryj_buttony_dla_disconnect, ukryj_buttony_dla_niezgodnej_wersji and
+            ' btnConnect_Click hid comes back; specials stay closed until Button56.
+            Button33.Visible = True
+            Button56.Visible = True
+            Button96.Visible = True
+            Button97.Visible = True
+            GroupBox2.Visible = True
+            Button7.Visible = True
+            Button2.Visible = True
+            Button38.Visible = True
+            Button69.Visible = True
+            Button32.Visible = True
+            txtDataReceived.Visible = True
+            Label24.ForeColor = Color.Green
+            Label24.Text = "Base station " + odczytana_wersja_bazy + " - compatible"
+        Else
+            Label24.ForeColor = Color.Red
+            If odczytana_wersja_bazy = "" Then
+                Label24.Text = "No answer from base station - version unknown !"
+            Else
+                Label24.Text = "Base station " + odczytana_wersja_bazy + " not compatible (needs " + zgodna_wersja_bazy + ") !"
+            End If
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Start-up connection, once: reopens the port that cbbCOMPorts_SelectedIndexChanged saved in
+    ''' COM_settings.txt, if it is among the ports. auto_com_otwarty keeps connect quiet and the
+    ''' combo's own handler out while the port is selected.
+    ''' </summary>
+    Private Sub Timer12_Tick(sender As System.Object, e As System.EventArgs) Handles Timer12.Tick
+        Timer12.Enabled = False
+
+        Dim txtToRead As String = Application.StartupPath + "\COM_settings.txt"
+        If System.IO.File.Exists(txtToRead) = False Then Exit Sub
+
+        Dim zapisany_port As String = ""
+        Try
+            zapisany_port = System.IO.File.ReadAllLines(txtToRead)(0).Trim()
+        Catch ex As Exception
+        End Try
+        If cbbCOMPorts.Items.Contains(zapisany_port) = False Then Exit Sub
+
+        auto_com_otwarty = True
+        cbbCOMPorts.SelectedItem = zapisany_port
+        connect()
+        auto_com_otwarty = False
+
+        If com_otwarty Then sprawdzamy_zgodnosc_wersji_oprogramowania()
+    End Sub
+
+    ''' <summary>
+    ''' Shows in Label2 the loggers 1-30 that updateTextBox has marked in aktywne_loggery.
+    ''' </summary>
+    Private Sub Timer11_Tick(sender As System.Object, e As System.EventArgs) Handles Timer11.Tick
+        Dim w_zasiegu As String = ""
+        For i = 1 To 30
+            If aktywne_loggery(i) Then w_zasiegu = w_zasiegu + i.ToString + " "
+        Next
+        Label2.Text = w_zasiegu.Trim()
+    End Sub
+
+    Private Sub Button96_Click(sender As System.Object, e As System.EventArgs) Handles Button96.Click 'group mode
+        ' updateTextBox keeps the "|...<" reply in indexy_obslugiwanych_loggerow; Timer9 shows it.
+        indexy_obslugiwanych_loggerow = ""
+        wyslij_polecenie("g")
+        Timer9.Enabled = True
+    End Sub
+
+    Private Sub Timer9_Tick(sender As System.Object, e As System.EventArgs) Handles Timer9.Tick
+        Timer9.Enabled = False
+        If indexy_obslugiwanych_loggerow = "" Then
+            MsgBox("No answer from base station - groups unknown !")
+        Else
+            Dim grupy As String = indexy_obslugiwanych_loggerow
+            If grupy.Contains("<") Then grupy = grupy.Substring(0, grupy.IndexOf("<"))
+            MsgBox("Actual groups: " + grupy, MsgBoxStyle.OkOnly, "GROUP MODE")
+        End If
+    End Sub
+
+    Private Sub Button99_Click(sender As System.Object, e As System.EventArgs) Handles Button99.Click 'send command
+        If TextBox7.Text = "" Then
+            MsgBox("You must type a command first !")
+            Exit Sub
+        End If
+        wyslij_polecenie(TextBox7.Text)
+    End Sub
+
+    Private Sub Button102_Click(sender As System.Object, e As System.EventArgs) Handles Button102.Click 'check base version
+        sprawdzamy_zgodnosc_wersji_oprogramowania()
+    End Sub
+
+    Private Sub Button112_Click(sender As System.Object, e As System.EventArgs) Handles Button112.Click 'stop showing frames
+        pokazuj_odebrane_ramki = False
+    End Sub
+
+    Private Sub Button113_Click(sender As System.Object, e As System.EventArgs) Handles Button113.Click 'show frames
+        pokazuj_odebrane_ramki = True
+    End Sub
+
+    Private Sub Button93_Click(sender As System.Object, e As System.EventArgs) Handles Button93.Click 'preview on
+        RichTextBox1.Visible = True
+        rejestroj_do_rich_box1 = True
+    End Sub
+
+    Private Sub Button83_Click(sender As System.Object, e As System.EventArgs) Handles Button83.Click 'preview off
+        RichTextBox1.Visible = False
+        rejestroj_do_rich_box1 = False
+    End Sub
+
     '------------------------------------------------=============================
     Private Sub obsluga_GPGGA(ByVal linia As String)
         Dim fields() As String = linia.Split(","c)

@@ -923,6 +923,43 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Reads every record the SD card holds, erased ones too, into a file named after the current
+    ''' time. Button4_Click sends "?" for it, and Timer10 ends it once the base falls quiet.
+    ''' </summary>
+    Private Sub Button97_Click(sender As System.Object, e As System.EventArgs) Handles Button97.Click
+
+        trwa_odczyt_calej_SD = True
+        skonczony_odczyt_sd = False
+
+        AktualnaDataUsuniecia = ZwrocCzasNiezaleznyOdNarodu()
+
+        Label3.Visible = True
+        Label13.Visible = True
+        Label13.Text = ""
+
+        Button4_Click(Me, New EventArgs)
+        Timer10.Enabled = True
+
+    End Sub
+
+    ''' <summary>
+    ''' Ends the whole-card read at the first tick with nothing received; Timer1's next tick then
+    ''' closes the file.
+    ''' </summary>
+    Private Sub Timer10_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer10.Tick
+
+        If cos_przyslo Then
+            cos_przyslo = False
+            Exit Sub
+        End If
+
+        Timer10.Enabled = False
+        trwa_odczyt_calej_SD = False
+        skonczony_odczyt_sd = True
+
+    End Sub
+
     Private Sub Button35_Click(sender As System.Object, e As System.EventArgs) Handles Button35.Click
         przewijaj_okno_tekstowe = True
 

@@ -228,7 +228,7 @@ Partial Public Class Form1
         Button42.BackColor = Color.Red
     End Sub
 
-    Private Sub Button44_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button44_Click(sender As System.Object, e As System.EventArgs) Handles Button44.Click
         GroupBox14.BackColor = Color.Green
         ustawienia_bajty(25) = 49
         ustawione(8) = 1
@@ -278,7 +278,7 @@ Partial Public Class Form1
         Button48.BackColor = Color.Red
     End Sub
 
-    Private Sub Button49_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button49_Click(sender As System.Object, e As System.EventArgs) Handles Button49.Click
         GroupBox3.BackColor = Color.Green
         ' Bytes 4-6 become "005". Button58 writes "003" to the same bytes and flag.
         ustawienia_bajty(4) = 48
@@ -290,13 +290,13 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button50_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button50_Click(sender As System.Object, e As System.EventArgs) Handles Button50.Click
         OutputFolderSettings.ShowDialog()
         specials_widoczne = False
         odswierz_specials()
     End Sub
 
-    Private Sub Button54_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button54_Click(sender As System.Object, e As System.EventArgs) Handles Button54.Click
         Button54.BackColor = Color.Red
         GroupBox16.BackColor = Color.Green
         ustawienia_bajty(27) = 49
@@ -304,7 +304,7 @@ Partial Public Class Form1
         GroupBox16.Enabled = False
     End Sub
 
-    Private Sub Button53_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button53_Click(sender As System.Object, e As System.EventArgs) Handles Button53.Click
 
         Button53.BackColor = Color.Red
         GroupBox16.BackColor = Color.Green
@@ -399,7 +399,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button56_Click(sender As System.Object, e As System.EventArgs) 'specials
+    Private Sub Button56_Click(sender As System.Object, e As System.EventArgs) Handles Button56.Click 'specials
         If specials_widoczne = False Then
             specials_widoczne = True
             odswierz_specials()
@@ -411,12 +411,12 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button57_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button57_Click(sender As System.Object, e As System.EventArgs) Handles Button57.Click
         txtDataReceived.Text = ""
         OstatniaPozycjaIsInRangeWLewymTextBoxie = -1
     End Sub
 
-    Private Sub Button58_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button58_Click(sender As System.Object, e As System.EventArgs) Handles Button58.Click
         ustawione(1) = 1
         ustawienia_bajty(4) = 48
         ustawienia_bajty(5) = 48
@@ -426,7 +426,7 @@ Partial Public Class Form1
         GroupBox3.Enabled = False
     End Sub
 
-    Private Sub Timer4_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer4_Tick(sender As System.Object, e As System.EventArgs) Handles Timer4.Tick
         If wlacz_okno_1 = True Then
 
             Me.Enabled = True
@@ -441,7 +441,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Timer6_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer6_Tick(sender As System.Object, e As System.EventArgs) Handles Timer6.Tick
         ' Counts ticks, so elapsed time is this count multiplied by the Timer6 interval.
         czas_od_odbioru += 1
     End Sub
@@ -483,7 +483,7 @@ Partial Public Class Form1
         Button40.Enabled = True
     End Sub
 
-    Private Sub Button59_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button59_Click(sender As System.Object, e As System.EventArgs) Handles Button59.Click
         ustawione(3) = 1
         GroupBox4.BackColor = Color.Green
         ' Bytes 18-19 become "48" as ASCII digits 52,56.
@@ -493,7 +493,7 @@ Partial Public Class Form1
         Button59.BackColor = Color.Red
     End Sub
 
-    Private Sub Button60_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button60_Click(sender As System.Object, e As System.EventArgs) Handles Button60.Click
         GroupBox7.BackColor = Color.Green
         ustawione(5) = 1
         ' Bytes 13-14 become "99".
@@ -503,26 +503,26 @@ Partial Public Class Form1
         Button60.BackColor = Color.Red
     End Sub
 
-    Private Sub Button61_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button61_Click(sender As System.Object, e As System.EventArgs) Handles Button61.Click
         RichTextBox1.Text = ""
     End Sub
 
-    Private Sub Button62_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button62_Click(sender As System.Object, e As System.EventArgs) Handles Button62.Click
 
         przewijaj_okno_podgladu = False
 
     End Sub
 
-    Private Sub Button63_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button63_Click(sender As System.Object, e As System.EventArgs) Handles Button63.Click
         przewijaj_okno_podgladu = True
     End Sub
 
-    Private Sub Label8_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Label8_Click(sender As System.Object, e As System.EventArgs) Handles Label8.Click
         Label3.Visible = True
         MOZNA_WLACZYC_TRYB_MASTERA = True
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim outString As String
 
         outString = "j"
@@ -542,7 +542,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub Button64_Click(sender As System.Object, e As System.EventArgs) 'dont change sensitivity
+    Private Sub Button64_Click(sender As System.Object, e As System.EventArgs) Handles Button64.Click 'dont change sensitivity
         ' Byte 15 becomes "0". This also sets ustawione(11), the same flag Button65 sets, and
         ' hides the sensitivity choices.
         ustawienia_bajty(15) = 48
@@ -556,7 +556,7 @@ Partial Public Class Form1
         Button64.BackColor = Color.Red
     End Sub
 
-    Private Sub Button19_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub Button19_Click_1(sender As System.Object, e As System.EventArgs) Handles Button19.Click
         Diving_sensor_sensitivity_ustawiony = True
         Button19.BackColor = Color.Red
         ' Bytes 9-10 become "20". Button18 and Button17 write "40" and "80", and all three set
@@ -567,7 +567,7 @@ Partial Public Class Form1
         GroupBox5.Enabled = False
     End Sub
 
-    Private Sub Button18_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub Button18_Click_1(sender As System.Object, e As System.EventArgs) Handles Button18.Click
         Button18.BackColor = Color.Red
         Diving_sensor_sensitivity_ustawiony = True
         ustawienia_bajty(9) = 52
@@ -576,7 +576,7 @@ Partial Public Class Form1
         GroupBox5.Enabled = False
     End Sub
 
-    Private Sub Button17_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub Button17_Click_1(sender As System.Object, e As System.EventArgs) Handles Button17.Click
         Diving_sensor_sensitivity_ustawiony = True
         Button17.BackColor = Color.Red
         ustawienia_bajty(9) = 56
@@ -585,7 +585,7 @@ Partial Public Class Form1
         GroupBox5.Enabled = False
     End Sub
 
-    Private Sub Button65_Click(sender As System.Object, e As System.EventArgs) 'diving_sensor_sensitivity
+    Private Sub Button65_Click(sender As System.Object, e As System.EventArgs) Handles Button65.Click 'diving_sensor_sensitivity
         ' Button65 only marks the group done; the bytes are written by Button17, Button18 or
         ' Button19.
         If Diving_sensor_sensitivity_ustawiony = False Then MsgBox("You must select Diving sensor sensitivity first !") : Exit Sub
@@ -598,7 +598,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button66_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button66_Click(sender As System.Object, e As System.EventArgs) Handles Button66.Click
         ustawione(2) = 1
         GroupBox1.BackColor = Color.Green
         ustawienia_bajty(7) = 48
@@ -608,19 +608,163 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub Button103_Click(sender As System.Object, e As System.EventArgs) Handles Button103.Click 'movement control
+        ' Shows the lists with the placeholder texts Button39 checks for; Button39 writes the choice.
+        Button103.Visible = False
+        ComboBox4.Text = "SELECT SENSITIVITY"
+        ComboBox5.Text = "SELECT SCAN TIME"
+        ComboBox4.Visible = True
+        ComboBox5.Visible = True
+        Button39.Visible = True
+    End Sub
 
-    Private Sub Button67_Click(sender As System.Object, e As System.EventArgs)
-        If Form5.Visible = True Then
-            Form5.BringToFront()
+    Private Sub Button100_Click(sender As System.Object, e As System.EventArgs) Handles Button100.Click 'ON, registers all divings
+        ' Byte 15 becomes "2". As with Button31, the group is marked done by the sensitivity and
+        ' after-immersion choices.
+        ustawienia_bajty(15) = 50
+        Button100.BackColor = Color.Red
+        Button64.Visible = False
+        Button74.Visible = True
+    End Sub
+
+    Private Sub Button101_Click(sender As System.Object, e As System.EventArgs) Handles Button101.Click 'water pressure registration
+        ' wyczysc_ustawienia hides these again.
+        Button101.BackColor = Color.Red
+        Label14.Visible = True
+        Button104.Visible = True
+        Button105.Visible = True
+        Button106.Visible = True
+        Button107.Visible = True
+        Button108.Visible = True
+        Button109.Visible = True
+        Button110.Visible = True
+        Button111.Visible = True
+    End Sub
+
+    Private Sub Button104_Click(sender As System.Object, e As System.EventArgs) Handles Button104.Click 'no gradient 1 s
+        ' Byte 15 is "3".."6" for no gradient 1, 2, 4, 5 s (Button104 to Button107) and "7".."9", "A"
+        ' for gradient 3 hPa 1, 2, 4, 5 s (Button108 to Button111). Each marks ustawione(11).
+        ustawienia_bajty(15) = 51
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button104.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button105_Click(sender As System.Object, e As System.EventArgs) Handles Button105.Click
+        ustawienia_bajty(15) = 52
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button105.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button106_Click(sender As System.Object, e As System.EventArgs) Handles Button106.Click
+        ustawienia_bajty(15) = 53
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button106.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button107_Click(sender As System.Object, e As System.EventArgs) Handles Button107.Click
+        ustawienia_bajty(15) = 54
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button107.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button108_Click(sender As System.Object, e As System.EventArgs) Handles Button108.Click 'gradient 3 hPa 1 s
+        ustawienia_bajty(15) = 55
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button108.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button109_Click(sender As System.Object, e As System.EventArgs) Handles Button109.Click
+        ustawienia_bajty(15) = 56
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button109.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button110_Click(sender As System.Object, e As System.EventArgs) Handles Button110.Click
+        ustawienia_bajty(15) = 57
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button110.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button111_Click(sender As System.Object, e As System.EventArgs) Handles Button111.Click
+        ustawienia_bajty(15) = 65
+        ustawione(11) = 1
+        GroupBox8.BackColor = Color.Green
+        GroupBox8.Enabled = False
+        Button111.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button98_Click(sender As System.Object, e As System.EventArgs) Handles Button98.Click 'zmiana nazwy loggera
+        If zmiana_nazwy.Visible = True Then
+            zmiana_nazwy.BringToFront()
         Else
-            Form5.Show()
+            zmiana_nazwy.Show()
+        End If
+    End Sub
+
+    Private Sub Button114_Click(sender As System.Object, e As System.EventArgs) Handles Button114.Click 'aktywacja drop-off
+        wyslij_zapytanie_do_loggera("DRO")
+    End Sub
+
+    Private Sub Button119_Click(sender As System.Object, e As System.EventArgs) Handles Button119.Click 'odczyt akcelerometru
+        wyslij_zapytanie_do_loggera("AKC")
+    End Sub
+
+    ''' <summary>
+    ''' Sends a frame with the tag in bytes 4-6, where a settings frame has the GPS interval, for the
+    ''' logger in ComboBox3, and waits for the answer that updateTextBox shows with Button86 or
+    ''' Button87. Timer7 gives up.
+    ''' </summary>
+    Private Sub wyslij_zapytanie_do_loggera(ByVal znacznik As String)
+        If ComboBox3.Text = "" Then MsgBox("You must select Logger Nr 1..30 !") : Exit Sub
+        Dim tekst As String
+        ' The logger number is padded to two characters, as Button2 does.
+        If Val(ComboBox3.Text) < 10 Then tekst = "0" & ComboBox3.Text Else tekst = ComboBox3.Text
+        Try
+            serialPort.Write(">" & "XXX" & znacznik & "XXXXXXXXXXXXXXXXXXXXX" & tekst & "  <")
+        Catch ex As Exception
+            MsgBox("Problem with serial port - check connections !")
+            End
+        End Try
+        Button86.Visible = False
+        Button87.Visible = False
+        Button88.Visible = True
+        Timer7.Stop()
+        Timer7.Start()
+    End Sub
+
+    Private Sub Timer7_Tick(sender As System.Object, e As System.EventArgs) Handles Timer7.Tick
+        ' No answer within the interval: stop waiting.
+        Timer7.Enabled = False
+        Button88.Visible = False
+    End Sub
+
+
+    Private Sub Button67_Click(sender As System.Object, e As System.EventArgs) Handles Button67.Click
+        If settings_decoder.Visible = True Then
+            settings_decoder.BringToFront()
+        Else
+            settings_decoder.Show()
         End If
 
 
     End Sub
 
 
-    Private Sub Button68_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button68_Click(sender As System.Object, e As System.EventArgs) Handles Button68.Click
         Dim openFile = New OpenFileDialog()
         Dim result = openFile.ShowDialog()
         If result = DialogResult.OK Then
@@ -629,9 +773,8 @@ Partial Public Class Form1
                 converter.Konwertuj(openFile.FileName)
                 MsgBox("Done.", MsgBoxStyle.Information)
                 Dim prosess = New ProcessStartInfo("explorer")
-                ' OpenFileDialog returns a full path, so the last "\" separates the containing
-                ' folder.
-                Dim s = openFile.FileName.Substring(0, openFile.FileName.LastIndexOf("\"))
+                ' OpenFileDialog returns a full path; explorer opens its folder.
+                Dim s = IO.Path.GetDirectoryName(openFile.FileName)
                 ' The folder is quoted so that a path containing spaces reaches explorer as one
                 ' argument.
                 prosess.Arguments = """" & s & """"
@@ -643,7 +786,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button69_Click(sender As System.Object, e As System.EventArgs) 'dezaktywacja wszystkich loggerow
+    Private Sub Button69_Click(sender As System.Object, e As System.EventArgs) Handles Button69.Click 'dezaktywacja wszystkich loggerow
 
         ' Nothing is sent while the base is busy; the user must press the button again.
         If czekaj_na_gotowosc_bazy() = False Then

@@ -93,7 +93,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Label1.Visible = False
         Me.Text = "Tracker " & wersja_trackera
         Label7.Text = ""
@@ -171,6 +171,27 @@ Partial Public Class Form1
         ' Polling starts only after the buttons are hidden.
         Timer11.Enabled = True 'rozpoczecie pooling loggerow
 
+        ' Mono's SerialPort never raises DataReceived, so there a thread of the form's own raises it.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Dim odbior As New System.Threading.Thread(AddressOf odbieraj_pod_mono)
+            odbior.IsBackground = True
+            odbior.Start()
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Calls DataReceived, as .NET's SerialPort does, whenever bytes wait on the open port, for as
+    ''' long as the form lives.
+    ''' </summary>
+    Private Sub odbieraj_pod_mono()
+        Do Until IsDisposed
+            Try
+                If serialPort.IsOpen AndAlso serialPort.BytesToRead > 0 Then DataReceived(serialPort, Nothing)
+            Catch ex As Exception
+            End Try
+            System.Threading.Thread.Sleep(20)
+        Loop
     End Sub
 
 

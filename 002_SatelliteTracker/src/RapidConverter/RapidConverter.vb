@@ -15,9 +15,8 @@ Public Class RapidConverter
 
 	End Sub
 	Public Sub Konwertuj(ByVal SciezkaKonwertowanego As String)
-		' The folder is the source path up to its last backslash. A path without a backslash makes
-		' Substring throw.
-		FolderRawLogow = SciezkaKonwertowanego.Substring(0, SciezkaKonwertowanego.LastIndexOf("\"))
+		' The folder that holds the source log.
+		FolderRawLogow = IO.Path.GetDirectoryName(SciezkaKonwertowanego)
 		' There is one list for each possible two-digit id from 00 to 99, so the parsed id indexes
 		' the array directly.
 		ReDim WczytaneRekordy(99)
