@@ -8,6 +8,7 @@ for projekt in 001_PLoader/src 002_SatelliteTracker/src stubs/BaseStation 001_PL
     dotnet build -nologo -v q "$projekt"
 done
 export MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/libttyshim.so" PATH="$PWD/stubs:$PATH"
+export ALSA_CONFIG_PATH="/usr/share/alsa/alsa.conf:$PWD/stubs/asound.conf"
 set +e
 xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
     001_PLoader/tests/bin/Debug/net48/PLoader.Tests.dll \

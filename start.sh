@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Starts one of the programs under Mono, after build.sh: bash start.sh PLoader | SatelliteTracker
 # The port driver stand-in is preloaded so the programs can open the base-station stand-in's port,
-# and stubs/ goes first on the PATH for the Windows Explorer stand-in.
+# stubs/ goes first on the PATH for the Windows Explorer stand-in, and ALSA plays into the sound
+# card stand-in.
 set -euo pipefail
 cd "$(dirname "$0")"
 case "${1:-}" in
@@ -10,4 +11,5 @@ case "${1:-}" in
     *) echo "usage: bash start.sh PLoader | SatelliteTracker" >&2; exit 2 ;;
 esac
 export MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/libttyshim.so" PATH="$PWD/stubs:$PATH"
+export ALSA_CONFIG_PATH="/usr/share/alsa/alsa.conf:$PWD/stubs/asound.conf"
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe"; else exec xvfb-run -a mono "$exe"; fi

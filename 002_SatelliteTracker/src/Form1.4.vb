@@ -371,6 +371,7 @@ Partial Public Class Form1
             Button83.Visible = True 'ComboBox8
             Button83.BackColor = Color.Yellow
             Button78.Visible = True
+            Button68.Visible = True
             Button98.Visible = True
             Button98.BackColor = Color.Yellow
             Button93.Visible = True
@@ -383,7 +384,7 @@ Partial Public Class Form1
             Button112.Visible = False
             Button113.Visible = False
             Button102.Visible = False
-            ' Button81 and Button68 are hidden here but are not made visible by the branch above.
+            ' Button81 is hidden here but is not made visible by the branch above.
             Button81.Visible = False
             Button80.Visible = False
             Button50.Visible = False
