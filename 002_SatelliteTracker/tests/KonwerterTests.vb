@@ -31,6 +31,43 @@ Public Class KonwerterTests
     End Sub
 
     <Fact>
+    Public Sub Button68_konwertuje_pobrany_log_i_pokazuje_folder()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "test-button68-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim log = IO.Path.Combine(folder, "20180601000000.txt")
+        ' UTF-16, as a download writes it.
+        IO.File.WriteAllLines(log, {"15122610305212345N01830500EP0107"}, Text.Encoding.Unicode)
+        SatelliteTracker.My.MySettings.Default.OutputFolder = IO.Path.GetTempPath()
+        Komunikaty.Clear()
+        Dim otwarte As Date = Date.MaxValue
+        ' Mono's file dialog locks up when Open is pressed before it has listed the folder.
+        Obsluga = Sub(okno)
+                      If okno.Text <> "Open" Then Exit Sub
+                      If otwarte = Date.MaxValue Then otwarte = Date.Now
+                      If Date.Now < otwarte.AddSeconds(1) Then Exit Sub
+                      Dim wybor = okno.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(okno)
+                      CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(wybor), Control).Text = log
+                      okno.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                  End Sub
+        Using baza As New StandIn("/dev/ttyUSB64", "tracker")
+            Dim f = SatelliteTracker.My.MyProject.Forms.Form1
+            f.Show()
+            Try
+                f.cbbCOMPorts.SelectedItem = "/dev/ttyUSB64"
+                Assert.True(Czekaj(Function() f.Button56.Visible, 20), f.Label24.Text)
+                f.Button56.PerformClick()
+                f.Button68.PerformClick()
+                Assert.True(JestKomunikat("Done."), String.Join(" | ", Komunikaty))
+                Assert.Contains("18.508333,52.205750,0", IO.File.ReadAllText(IO.Path.Combine(folder, "07.kml")))
+            Finally
+                Obsluga = Nothing
+                f.Close()
+                IO.File.Delete(IO.Path.Combine(Application.StartupPath, "COM_settings.txt"))
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Dekoder_z_Button67_dekoduje_ustawienia_wedlug_galezi()
         SatelliteTracker.My.MySettings.Default.OutputFolder = IO.Path.GetTempPath()
         Dim f = SatelliteTracker.My.MyProject.Forms.Form1
