@@ -187,7 +187,8 @@ Partial Public Class Form1
 
                 ' On timeout, whatever is still buffered on the port is written before closing, so
                 ' the partial file keeps everything received.
-                swa.Write(serialPort.ReadExisting())      ' jeszcze raz jeszcze raz 
+                ' Mono's ReadExisting waits for a byte when none is buffered.
+                If serialPort.BytesToRead > 0 Then swa.Write(serialPort.ReadExisting()) ' jeszcze raz jeszcze raz 
 
                 swa.Close()
                 fsa.Close()
