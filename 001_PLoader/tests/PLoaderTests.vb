@@ -43,8 +43,9 @@ Public Class PLoaderTests
     <Fact>
     Public Sub Odpowiedz_z_zla_suma_lub_innym_adresem_nie_jest_odpowiedzia()
         Dim socat = Para("/tmp/test-ploader-pc", "/tmp/test-ploader-drugi")
-        Dim baza = OtworzBaze("/tmp/test-ploader-drugi")
+        Dim baza As SerialPort = Nothing
         Try
+            baza = OtworzBaze("/tmp/test-ploader-drugi")
             rs_port_new.PortName = "/tmp/test-ploader-pc"
             rs_port_new.Open()
             rs.adres = 0
@@ -59,7 +60,7 @@ Public Class PLoaderTests
             Assert.Equal(7, CInt(wersja_bootloadera))
             Assert.Equal(252, CInt(potwierdzenie))
         Finally
-            rs_port_new.Close() : baza.Close() : Zakoncz(socat)
+            rs_port_new.Close() : baza?.Close() : Zakoncz(socat)
         End Try
     End Sub
 

@@ -37,8 +37,6 @@ Public Class KonwerterTests
         Dim log = IO.Path.Combine(folder, "20180601000000.txt")
         ' UTF-16, as a download writes it.
         IO.File.WriteAllLines(log, {"15122610305212345N01830500EP0107"}, Text.Encoding.Unicode)
-        SatelliteTracker.My.MySettings.Default.OutputFolder = IO.Path.GetTempPath()
-        Komunikaty.Clear()
         Dim otwarte As Date = Date.MaxValue
         ' Mono's file dialog locks up when Open is pressed before it has listed the folder.
         Obsluga = Sub(okno)
@@ -50,10 +48,8 @@ Public Class KonwerterTests
                       okno.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
                   End Sub
         Using baza As New StandIn("/dev/ttyUSB64", "tracker")
-            Dim f = SatelliteTracker.My.MyProject.Forms.Form1
-            f.Show()
+            Dim f = Otworz("/dev/ttyUSB64")
             Try
-                f.cbbCOMPorts.SelectedItem = "/dev/ttyUSB64"
                 Assert.True(Czekaj(Function() f.Button56.Visible, 20), f.Label24.Text)
                 f.Button56.PerformClick()
                 f.Button68.PerformClick()
@@ -61,18 +57,14 @@ Public Class KonwerterTests
                 Assert.Contains("18.508333,52.205750,0", IO.File.ReadAllText(IO.Path.Combine(folder, "07.kml")))
             Finally
                 Obsluga = Nothing
-                f.Close()
-                IO.File.Delete(IO.Path.Combine(Application.StartupPath, "COM_settings.txt"))
+                Zamknij(f)
             End Try
         End Using
     End Sub
 
     <Fact>
     Public Sub Dekoder_z_Button67_dekoduje_ustawienia_wedlug_galezi()
-        SatelliteTracker.My.MySettings.Default.OutputFolder = IO.Path.GetTempPath()
-        Dim f = SatelliteTracker.My.MyProject.Forms.Form1
-        f.Show()
-        Komunikaty.Clear()
+        Dim f = Otworz()
         f.Button67.PerformClick()
         Dim dekoder = SatelliteTracker.My.MyProject.Forms.settings_decoder
         Try

@@ -3,7 +3,6 @@ Imports SatelliteTracker
 ' Downloading the logs, reading the whole SD card and erasing the base (ports /dev/ttyUSB75-79).
 Public Class PobieranieTests
 
-    Private ReadOnly plik_portu As String = IO.Path.Combine(Windows.Forms.Application.StartupPath, "COM_settings.txt")
     Private ReadOnly folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "test-pobieranie-" & Guid.NewGuid().ToString("N"))
     ' The stand-in's records since its last erase (stubs/BaseStation/records.txt, erased 20180601000000).
     Private ReadOnly od_kasowania As String() = {
@@ -11,21 +10,8 @@ Public Class PobieranieTests
         "04061808305301300S01805700WB0607", "10061814005014321N02012345E03312"}
     Private odebrane As String = ""
 
-    ' Opens Form1 as the program does and chooses the port in the list, as a user does.
-    Private Function Otworz(ByVal port As String) As Form1
-        SatelliteTracker.My.MySettings.Default.OutputFolder = folder
-        Komunikaty.Clear()
-        Odpowiedz = "OK"
-        Dim f = SatelliteTracker.My.MyProject.Forms.Form1
-        f.Show()
-        Czekaj(Function() Not f.Timer12.Enabled, 5)
-        f.cbbCOMPorts.SelectedItem = port
-        Return f
-    End Function
-
     Private Sub Zamknij(ByVal f As Form1)
-        f.Close()
-        IO.File.Delete(plik_portu)
+        PomocTrackera.Zamknij(f)
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
     End Sub
 
@@ -44,7 +30,7 @@ Public Class PobieranieTests
     <Fact>
     Public Sub Pobieranie_zapisuje_rekordy_bazy_w_pliku_since_daty_i_oddaje_okno()
         Using baza As New StandIn("/dev/ttyUSB75", "tracker")
-            Dim f = Otworz("/dev/ttyUSB75")
+            Dim f = Otworz("/dev/ttyUSB75", folder)
             Try
                 Assert.True(Czekaj(Function() f.Button33.Visible, 20), f.Label24.Text)
                 f.Button33.PerformClick()
@@ -63,7 +49,7 @@ Public Class PobieranieTests
     <Fact>
     Public Sub Kasowanie_wysyla_ramke_z_data_i_d_a_nastepne_pobieranie_nie_ma_czego_pobrac()
         Using baza As New StandIn("/dev/ttyUSB76", "tracker")
-            Dim f = Otworz("/dev/ttyUSB76")
+            Dim f = Otworz("/dev/ttyUSB76", folder)
             Try
                 Assert.True(Czekaj(Function() f.Button33.Visible, 20), f.Label24.Text)
                 f.Button56.PerformClick()
@@ -97,7 +83,7 @@ Public Class PobieranieTests
         Try
             Using baza As New IO.Ports.SerialPort("/tmp/pt5-baza", 38400)
                 baza.Open()
-                f = Otworz("/dev/ttyUSB77")
+                f = Otworz("/dev/ttyUSB77", folder)
                 baza.Write("?")
                 Assert.True(Czekaj(Function() Przyszlo(baza, "v"), 5))
                 baza.Write("vBASE 2018.12.07" & vbCrLf)
@@ -114,7 +100,7 @@ Public Class PobieranieTests
                 Assert.True(Czekaj(Function() f.Enabled, 5))
             End Using
         Finally
-            If f IsNot Nothing Then Zamknij(f)
+            Zamknij(f)
             Zakoncz(socat)
         End Try
     End Sub
@@ -122,7 +108,7 @@ Public Class PobieranieTests
     <Fact>
     Public Sub Odczyt_calej_karty_konczy_sie_sam_i_zapisuje_wszystkie_rekordy()
         Using baza As New StandIn("/dev/ttyUSB78", "tracker")
-            Dim f = Otworz("/dev/ttyUSB78")
+            Dim f = Otworz("/dev/ttyUSB78", folder)
             Try
                 Assert.True(Czekaj(Function() f.Button97.Visible, 20), f.Label24.Text)
                 Dim przed = Now

@@ -4,18 +4,6 @@ Imports SatelliteTracker
 ' the tracker shows of what it hears.
 Public Class PolaczenieTests
 
-    Private ReadOnly plik_portu As String = IO.Path.Combine(Windows.Forms.Application.StartupPath, "COM_settings.txt")
-
-    ' Opens Form1 as the program does and waits out the start-up connection (Timer12).
-    Private Function Otworz() As Form1
-        SatelliteTracker.My.MySettings.Default.OutputFolder = IO.Path.GetTempPath()
-        Komunikaty.Clear()
-        Dim f = SatelliteTracker.My.MyProject.Forms.Form1
-        f.Show()
-        Czekaj(Function() Not f.Timer12.Enabled, 5)
-        Return f
-    End Function
-
     ' Chooses the port in the list, as a user does, and waits for the version check's verdict.
     Private Sub Wybierz(ByVal f As Form1, ByVal port As String)
         f.cbbCOMPorts.SelectedItem = port
@@ -37,8 +25,7 @@ Public Class PolaczenieTests
                 f.Button96.PerformClick()
                 Assert.True(Czekaj(Function() JestKomunikat("Actual groups: ABC KLM"), 8), String.Join("|", Komunikaty))
             Finally
-                f.Close()
-                IO.File.Delete(plik_portu)
+                Zamknij(f)
             End Try
         End Using
     End Sub
@@ -68,9 +55,8 @@ Public Class PolaczenieTests
                 Assert.False(f.Button33.Visible)
             End Using
         Finally
-            If f IsNot Nothing Then f.Close()
+            Zamknij(f)
             Zakoncz(socat)
-            IO.File.Delete(plik_portu)
         End Try
     End Sub
 
@@ -81,12 +67,12 @@ Public Class PolaczenieTests
             Try
                 ' Written as cbbCOMPorts_SelectedIndexChanged writes it (UTF-8 with BOM). A saved port
                 ' that is not plugged in: nothing opens, nothing is said.
-                IO.File.WriteAllText(plik_portu, "/dev/ttyUSB74" & vbCrLf, Text.Encoding.UTF8)
+                IO.File.WriteAllText(PlikPortu, "/dev/ttyUSB74" & vbCrLf, Text.Encoding.UTF8)
                 f = Otworz()
                 Assert.False(f.serialPort.IsOpen)
                 Assert.Empty(Komunikaty)
                 f.Close()
-                IO.File.WriteAllText(plik_portu, "/dev/ttyUSB73" & vbCrLf, Text.Encoding.UTF8)
+                IO.File.WriteAllText(PlikPortu, "/dev/ttyUSB73" & vbCrLf, Text.Encoding.UTF8)
                 f = Otworz()
                 Assert.True(f.serialPort.IsOpen)
                 Assert.Equal("/dev/ttyUSB73", f.serialPort.PortName)
@@ -94,8 +80,7 @@ Public Class PolaczenieTests
                 Assert.True(Czekaj(Function() f.Label24.Text.EndsWith("- compatible"), 15), f.Label24.Text)
                 Assert.Empty(Komunikaty)
             Finally
-                f?.Close()
-                IO.File.Delete(plik_portu)
+                Zamknij(f)
             End Try
         End Using
     End Sub
@@ -120,8 +105,7 @@ Public Class PolaczenieTests
                 Assert.True(Czekaj(Function() f.Label7.Text = "SWITCHING OFF !!!", 5), f.Label7.Text)
                 Assert.Contains("settings queued for logger 7", baza.Konsola())
             Finally
-                f.Close()
-                IO.File.Delete(plik_portu)
+                Zamknij(f)
             End Try
         End Using
     End Sub

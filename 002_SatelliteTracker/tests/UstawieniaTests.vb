@@ -6,24 +6,9 @@ Imports SatelliteTracker
 ' Programming a logger's settings, renaming a logger, and the drop-off query (issue 6).
 Public Class UstawieniaTests
 
-    ' Opens Form1 and chooses the port in its list, as a user connects.
-    Private Function Polacz(ByVal port As String) As Form1
-        SatelliteTracker.My.MySettings.Default.OutputFolder = IO.Path.GetTempPath()
-        Dim f = SatelliteTracker.My.MyProject.Forms.Form1
-        f.Show()
-        Komunikaty.Clear()
-        f.cbbCOMPorts.SelectedItem = port
-        Return f
-    End Function
-
-    Private Sub Zamknij(ByVal f As Form1)
-        f.Close()
-        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "COM_settings.txt"))
-    End Sub
-
     ' The test plays the base: its ready status, then the version it is asked for.
     Private Function PolaczZBaza(ByVal baza As SerialPort) As Form1
-        Dim f = Polacz("/dev/ttyUSB81")
+        Dim f = Otworz("/dev/ttyUSB81")
         baza.Write("?")
         Assert.True(Czekaj(Function()
                                If baza.BytesToRead > 0 AndAlso baza.ReadExisting().Contains("v") Then baza.Write("vBASE 2018.12.07" & vbCrLf)
@@ -45,7 +30,7 @@ Public Class UstawieniaTests
     <Fact>
     Public Sub Komplet_wyborow_dla_loggera_7_idzie_do_bazy_a_jego_raport_jest_zdekodowany()
         Using baza As New StandIn("/dev/ttyUSB80", "tracker", "2018.12.07")
-            Dim f = Polacz("/dev/ttyUSB80")
+            Dim f = Otworz("/dev/ttyUSB80")
             Try
                 Assert.True(Czekaj(Function() f.Button7.Visible, 20))
                 f.Button7.PerformClick()
@@ -85,8 +70,9 @@ Public Class UstawieniaTests
         Dim socat = Para("/dev/ttyUSB81", "/tmp/h6-baza")
         Dim baza As New SerialPort("/tmp/h6-baza", 38400, Parity.None, 8, StopBits.One)
         baza.Open()
-        Dim f = PolaczZBaza(baza)
+        Dim f As Form1 = Nothing
         Try
+            f = PolaczZBaza(baza)
             f.Button7.PerformClick()
             f.Button2.PerformClick()
             Assert.True(Czekaj(Function() JestKomunikat("You must choose one possible value for each parameter."), 5))
@@ -114,8 +100,9 @@ Public Class UstawieniaTests
         Dim socat = Para("/dev/ttyUSB81", "/tmp/h6-baza")
         Dim baza As New SerialPort("/tmp/h6-baza", 38400, Parity.None, 8, StopBits.One)
         baza.Open()
-        Dim f = PolaczZBaza(baza)
+        Dim f As Form1 = Nothing
         Try
+            f = PolaczZBaza(baza)
             f.ComboBox3.Text = "7"
             f.Button114.PerformClick()
             Assert.True(f.Button88.Visible)
@@ -133,7 +120,7 @@ Public Class UstawieniaTests
     <Fact>
     Public Sub Okno_zmiany_nazwy_odrzuca_zle_nazwy_a_zmienia_nazwe_loggera_na_zielono()
         Using baza As New StandIn("/dev/ttyUSB82", "tracker", "2018.12.07")
-            Dim f = Polacz("/dev/ttyUSB82")
+            Dim f = Otworz("/dev/ttyUSB82")
             Dim okno = SatelliteTracker.My.MyProject.Forms.zmiana_nazwy
             Try
                 Assert.True(Czekaj(Function() f.Button56.Visible, 20))
