@@ -262,7 +262,6 @@ Partial Class Form1
         '
         'Timer12
         '
-        Me.Timer12.Enabled = True
         Me.Timer12.Interval = 1000
         '
         'cbbCOMPorts

@@ -170,6 +170,8 @@ Partial Public Class Form1
         ukryj_buttony_dla_niezgodnej_wersji()
         ' Polling starts only after the buttons are hidden.
         Timer11.Enabled = True 'rozpoczecie pooling loggerow
+        ' The start-up connection, once the ports are listed and the output folder is known.
+        Timer12.Enabled = True
 
         ' Mono's SerialPort never raises DataReceived, so there a thread of the form's own raises it.
         If Type.GetType("Mono.Runtime") IsNot Nothing Then
