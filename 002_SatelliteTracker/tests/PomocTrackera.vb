@@ -1,4 +1,5 @@
 Imports SatelliteTracker
+Imports SatelliteTracker.Module1
 
 ' SatelliteTracker's tests open and close Form1 as the program does.
 Public Module PomocTrackera
@@ -10,6 +11,16 @@ Public Module PomocTrackera
     ''' list as a user does.
     ''' </summary>
     Public Function Otworz(Optional ByVal port As String = Nothing, Optional ByVal folder As String = Nothing) As Form1
+        ' The shared module outlives a Form1 here: its receive state starts as a new program's does.
+        OstatniaPozycjaIsInRangeWLewymTextBoxie = -1
+        OstatniaPozycjaWaitingForTransmissionWLewymTextBoxie = -1
+        trwa_odczyt = False
+        trwa_odczyt_calej_SD = False
+        odbierz_odpowiedz = False
+        pokazuj_odebrane_ramki = True
+        rejestroj_do_rich_box1 = False
+        nowa_nazwa = "XXXXXX"
+        nie_badaj_nazwy_zmienionego = True
         SatelliteTracker.My.MySettings.Default.OutputFolder = If(folder, IO.Path.GetTempPath())
         Komunikaty.Clear()
         Odpowiedz = "OK"
