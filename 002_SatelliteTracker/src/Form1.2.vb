@@ -870,10 +870,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button99_Click(sender As System.Object, e As System.EventArgs) Handles Button99.Click 'send command
-        If TextBox7.Text = "" Then
-            MsgBox("You must type a command first !")
-            Exit Sub
-        End If
         wyslij_polecenie(TextBox7.Text)
     End Sub
 

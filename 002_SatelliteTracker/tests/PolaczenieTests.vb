@@ -92,9 +92,6 @@ Public Class PolaczenieTests
             Try
                 Wybierz(f, "/dev/ttyUSB74")
                 Assert.True(Czekaj(Function() f.Label7.Text.StartsWith("WORK "), 5))
-                ' An empty command box sends nothing.
-                f.Button99.PerformClick()
-                Assert.True(JestKomunikat("You must type a command first !"))
                 ' Settings for logger 07 with telemetry on: queued ("#"), then sent when it is heard ("T").
                 f.TextBox7.Text = ">XXX010014005601100000240111" & "07  <"
                 f.Button99.PerformClick()

@@ -135,11 +135,11 @@ Public Class UstawieniaTests
                 Assert.DoesNotContain("rename", baza.Konsola())
                 okno.TextBox3.Text = "K" : okno.TextBox4.Text = "L" : okno.TextBox5.Text = "M"
                 okno.ComboBox1.SelectedItem = 7
-                okno.ComboBox2.SelectedItem = 7
+                okno.ComboBox2.SelectedItem = 9
                 okno.Button40.PerformClick()
                 Assert.True(Czekaj(Function() okno.BackColor = Color.Green, 20), baza.Konsola())
-                Assert.Contains("command: >ANYKLM9911111111111070711110" & "7  <", baza.Konsola())
-                Assert.Contains("logger 07 renamed to KLM07", baza.Konsola())
+                Assert.Contains("command: >ANYKLM9911111111111070911110" & "7  <", baza.Konsola())
+                Assert.Contains("logger 07 is now KLM09", baza.Konsola())
             Finally
                 okno.Close()
                 Zamknij(f)

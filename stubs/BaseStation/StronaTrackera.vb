@@ -92,10 +92,10 @@ Module StronaTrackera
         faza = (faza + 1) Mod 5
         If faza = 1 Then slyszany = wybierz_loggera()
         If slyszany Is Nothing OrElse Not slyszany.aktywny Then Exit Sub
+        If faza = 1 Then zastosuj_kolejke(slyszany)
         Dim nr As String = "0" & slyszany.numer.ToString("00")
         Select Case faza
             Case 1
-                zastosuj_kolejke(slyszany)
                 Console.WriteLine("logger " & slyszany.nazwa() & " heard")
                 wyslij("Waiting for transmision from logger nr " & nr & vbCrLf)
             Case 2
@@ -123,8 +123,10 @@ Module StronaTrackera
         Dim bajty As String = kolejka(l.numer)
         kolejka.Remove(l.numer)
         If Mid(bajty, 7, 2) = "99" Then
+            Dim stara As String = l.numer.ToString("00")
             l.litery = Mid(bajty, 4, 3)
-            Console.WriteLine("logger " & l.numer.ToString("00") & " renamed to " & l.nazwa())
+            l.numer = CInt(Val(Mid(bajty, 22, 2)))
+            Console.WriteLine("logger " & stara & " is now " & l.nazwa())
         Else
             l.ustawienia = Mid(bajty, 4, 24)
             Console.WriteLine("logger " & l.nazwa() & " took settings " & l.ustawienia)
@@ -220,13 +222,10 @@ Module StronaTrackera
                 End If
             Case Else
                 If Mid(bajty, 7, 2) = "99" Then
-                    ' Rename of the loggers numbered bytes 20-21 to bytes 22-23.
-                    Dim od As Integer = CInt(Val(Mid(bajty, 20, 2)))
-                    Dim do_ As Integer = CInt(Val(Mid(bajty, 22, 2)))
-                    For n As Integer = od To Math.Max(od, do_)
-                        kolejka(n) = bajty
-                    Next
-                    Console.WriteLine("  rename of loggers " & od & "-" & Math.Max(od, do_) & " to " & Mid(bajty, 4, 3) & " queued")
+                    ' Rename of the logger numbered bytes 20-21 to letters 4-6 and number 22-23.
+                    Dim stary As Integer = CInt(Val(Mid(bajty, 20, 2)))
+                    kolejka(stary) = bajty
+                    Console.WriteLine("  rename of logger " & stary & " to " & Mid(bajty, 4, 3) & Mid(bajty, 22, 2) & " queued")
                     nastepny_status = "#"
                 Else
                     kolejka(nr) = bajty
