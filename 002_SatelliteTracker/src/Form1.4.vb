@@ -642,70 +642,49 @@ Partial Public Class Form1
         Button111.Visible = True
     End Sub
 
-    Private Sub Button104_Click(sender As System.Object, e As System.EventArgs) Handles Button104.Click 'no gradient 1 s
-        ' Byte 15 is "3".."6" for no gradient 1, 2, 4, 5 s (Button104 to Button107) and "7".."9", "A"
-        ' for gradient 3 hPa 1, 2, 4, 5 s (Button108 to Button111). Each marks ustawione(11).
-        ustawienia_bajty(15) = 51
+    ''' <summary>
+    ''' Water pressure registration: byte 15 is "3".."6" for no gradient 1, 2, 4, 5 s (Button104 to
+    ''' Button107) and "7".."9", "A" for gradient 3 hPa 1, 2, 4, 5 s (Button108 to Button111). Each
+    ''' marks ustawione(11) and closes GroupBox8.
+    ''' </summary>
+    Private Sub wybierz_zapis_cisnienia(ByVal przycisk As Button, ByVal bajt As Byte)
+        ustawienia_bajty(15) = bajt
         ustawione(11) = 1
         GroupBox8.BackColor = Color.Green
         GroupBox8.Enabled = False
-        Button104.BackColor = Color.Red
+        przycisk.BackColor = Color.Red
+    End Sub
+
+    Private Sub Button104_Click(sender As System.Object, e As System.EventArgs) Handles Button104.Click 'no gradient 1 s
+        wybierz_zapis_cisnienia(Button104, 51)
     End Sub
 
     Private Sub Button105_Click(sender As System.Object, e As System.EventArgs) Handles Button105.Click
-        ustawienia_bajty(15) = 52
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button105.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button105, 52)
     End Sub
 
     Private Sub Button106_Click(sender As System.Object, e As System.EventArgs) Handles Button106.Click
-        ustawienia_bajty(15) = 53
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button106.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button106, 53)
     End Sub
 
     Private Sub Button107_Click(sender As System.Object, e As System.EventArgs) Handles Button107.Click
-        ustawienia_bajty(15) = 54
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button107.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button107, 54)
     End Sub
 
     Private Sub Button108_Click(sender As System.Object, e As System.EventArgs) Handles Button108.Click 'gradient 3 hPa 1 s
-        ustawienia_bajty(15) = 55
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button108.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button108, 55)
     End Sub
 
     Private Sub Button109_Click(sender As System.Object, e As System.EventArgs) Handles Button109.Click
-        ustawienia_bajty(15) = 56
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button109.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button109, 56)
     End Sub
 
     Private Sub Button110_Click(sender As System.Object, e As System.EventArgs) Handles Button110.Click
-        ustawienia_bajty(15) = 57
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button110.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button110, 57)
     End Sub
 
     Private Sub Button111_Click(sender As System.Object, e As System.EventArgs) Handles Button111.Click
-        ustawienia_bajty(15) = 65
-        ustawione(11) = 1
-        GroupBox8.BackColor = Color.Green
-        GroupBox8.Enabled = False
-        Button111.BackColor = Color.Red
+        wybierz_zapis_cisnienia(Button111, 65)
     End Sub
 
     Private Sub Button98_Click(sender As System.Object, e As System.EventArgs) Handles Button98.Click 'zmiana nazwy loggera
