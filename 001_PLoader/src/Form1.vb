@@ -41,7 +41,7 @@ Public Class Form1
         ' present would be treated as a newly plugged base.
         For port As Integer = 0 To My.Computer.Ports.SerialPortNames.Count - 1
             cbbCOMPorts.Items.Add(My.Computer.Ports.SerialPortNames(port))
-            porty_niebazowe = porty_niebazowe & My.Computer.Ports.SerialPortNames(port)
+            porty_niebazowe = porty_niebazowe & "|" & My.Computer.Ports.SerialPortNames(port) & "|"
         Next
         Label4.Text = "Please connect base station with USB."
         Label4.ForeColor = Color.Red
@@ -86,7 +86,7 @@ Public Class Form1
         reszta_z_dzielenie = 256 * ilosc_stron
 
         ' Fills the tail of the last page with 255 so every page sent holds 256 defined bytes.
-        If (reszta_z_dzielenie > i) Then
+        If (reszta_z_dzielenie + 256 > i) Then
             For bufor As Integer = i To reszta_z_dzielenie + 255
                 bajty(bufor) = 255
             Next
@@ -321,7 +321,6 @@ Public Class Form1
                 rs.adres = 0
                 'sprawdzenie zgdnosci wersji
                 zbadaj_zgodnosc_wersji()
-                wersje_zgodne = True
                 If wersje_zgodne Then
                     wyslij_program()
                 Else
@@ -333,11 +332,10 @@ Public Class Form1
                 rs.adres = ustawiany_sterownik
             End If
         Else
-            ' Reached when something answered the bootloader check, so the upload starts without
-            ' switching modes.
+            ' Reached when something answered the bootloader check, so the versions are compared
+            ' without switching modes.
             rs.adres = 0
             zbadaj_zgodnosc_wersji()
-            wersje_zgodne = True
             If wersje_zgodne Then
                 wyslij_program()
             Else
@@ -393,6 +391,7 @@ Public Class Form1
 
     Private Sub Button8_Click(sender As System.Object, e As System.EventArgs)
         connect()
+        If Not rs_port_new.IsOpen Then Exit Sub
         przeznaczenie_pliku = 3 'bootloader
         automatyczne_prgramowanie()
 
@@ -400,7 +399,7 @@ Public Class Form1
 
     Private Sub Button9_Click(sender As System.Object, e As System.EventArgs)
         For port As Integer = 0 To My.Computer.Ports.SerialPortNames.Count - 1
-            If porty_niebazowe.Contains(My.Computer.Ports.SerialPortNames(port)) Then
+            If porty_niebazowe.Contains("|" & My.Computer.Ports.SerialPortNames(port) & "|") Then
 
             Else
                 MsgBox("jest baza")
@@ -411,9 +410,9 @@ Public Class Form1
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         For port As Integer = 0 To My.Computer.Ports.SerialPortNames.Count - 1
-            ' porty_niebazowe holds the port names present at start-up, joined into one string.
+            ' porty_niebazowe holds the port names present at start-up, each between two "|".
             ' Any port not found in it is taken as the base station.
-            If porty_niebazowe.Contains(My.Computer.Ports.SerialPortNames(port)) Then
+            If porty_niebazowe.Contains("|" & My.Computer.Ports.SerialPortNames(port) & "|") Then
 
             Else
                 ' Stopped before connecting because the upload blocks the UI thread. Leaving the
@@ -426,6 +425,7 @@ Public Class Form1
                 Me.Refresh()
                 nazwa_portu_com = My.Computer.Ports.SerialPortNames(port)
                 connect()
+                If Not rs_port_new.IsOpen Then Exit Sub
                 przeznaczenie_pliku = 3
                 automatyczne_prgramowanie()
             End If

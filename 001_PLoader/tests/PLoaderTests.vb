@@ -41,6 +41,39 @@ Public Class PLoaderTests
     End Sub
 
     <Fact>
+    Public Sub Baza_z_inna_wersja_bootloadera_nie_dostaje_obrazu()
+        ' The stand-in's bootloader reports 19, the image is version 18: first a base that Form1
+        ' switches to its bootloader, then one plugged in with the bootloader already running.
+        For Each juz_w_bootloaderze In {False, True}
+            Dim plik = IO.Path.GetTempFileName()
+            Komunikaty.Clear()
+            Dim f As New Form1
+            f.Show()
+            Using baza As New StandIn(If(juz_w_bootloaderze, "/tmp/test-ploader-boot", "/dev/ttyUSB63"), "firmware", plik & " 19")
+                Try
+                    If juz_w_bootloaderze Then
+                        rs_port_new.PortName = "/tmp/test-ploader-boot"
+                        rs_port_new.Open()
+                        rs.adres = 0
+                        rs.wyslij_polecenie_uruchomienia_bootloadera()
+                        rs.odbierz_ramke()
+                        rs_port_new.Close()
+                        Process.Start("bash", "-c ""ln -sfn $(readlink /tmp/test-ploader-boot) /dev/ttyUSB63""").WaitForExit()
+                        Assert.True(Czekaj(Function() JestKomunikat("To nie jest program przeznaczony"), 20), baza.Konsola())
+                    Else
+                        Assert.True(Czekaj(Function() baza.Konsola().Contains("image written"), 20), baza.Konsola())
+                    End If
+                    Assert.Contains("bootloader version query", baza.Konsola())
+                    Assert.DoesNotContain("page 0", baza.Konsola())
+                    Assert.False(JestKomunikat("Upgraded successfully"))
+                Finally
+                    f.Close() : rs_port_new.Close() : IO.File.Delete("/dev/ttyUSB63")
+                End Try
+            End Using
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Odpowiedz_z_zla_suma_lub_innym_adresem_nie_jest_odpowiedzia()
         Dim socat = Para("/tmp/test-ploader-pc", "/tmp/test-ploader-drugi")
         Dim baza As SerialPort = Nothing
