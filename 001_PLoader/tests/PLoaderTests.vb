@@ -49,7 +49,7 @@ Public Class PLoaderTests
             Komunikaty.Clear()
             Dim f As New Form1
             f.Show()
-            Using baza As New StandIn(If(juz_w_bootloaderze, "/tmp/test-ploader-boot", "/dev/ttyUSB63"), "firmware", plik & " 19")
+            Using baza As New StandIn(If(juz_w_bootloaderze, "/tmp/test-ploader-boot", "/dev/ttyUSB60"), "firmware", plik & " 19")
                 Try
                     If juz_w_bootloaderze Then
                         rs_port_new.PortName = "/tmp/test-ploader-boot"
@@ -58,7 +58,7 @@ Public Class PLoaderTests
                         rs.wyslij_polecenie_uruchomienia_bootloadera()
                         rs.odbierz_ramke()
                         rs_port_new.Close()
-                        Process.Start("bash", "-c ""ln -sfn $(readlink /tmp/test-ploader-boot) /dev/ttyUSB63""").WaitForExit()
+                        Process.Start("bash", "-c ""ln -sfn $(readlink /tmp/test-ploader-boot) /dev/ttyUSB60""").WaitForExit()
                         Assert.True(Czekaj(Function() JestKomunikat("To nie jest program przeznaczony"), 20), baza.Konsola())
                     Else
                         Assert.True(Czekaj(Function() baza.Konsola().Contains("image written"), 20), baza.Konsola())
@@ -67,7 +67,7 @@ Public Class PLoaderTests
                     Assert.DoesNotContain("page 0", baza.Konsola())
                     Assert.False(JestKomunikat("Upgraded successfully"))
                 Finally
-                    f.Close() : rs_port_new.Close() : IO.File.Delete("/dev/ttyUSB63")
+                    f.Close() : rs_port_new.Close() : IO.File.Delete("/dev/ttyUSB60")
                 End Try
             End Using
         Next

@@ -183,6 +183,8 @@ Partial Public Class Form1
         If nie_badaj_nazwy_zmienionego = False Then
             If txtDataReceived.Text.Contains(nowa_nazwa) Then
                 txtDataReceived.Text = "NAME CHANGED "
+                OstatniaPozycjaIsInRangeWLewymTextBoxie = -1
+                OstatniaPozycjaWaitingForTransmissionWLewymTextBoxie = -1
                 nowa_nazwa = "XXXXXX"
             End If
         End If
@@ -456,7 +458,8 @@ Partial Public Class Form1
                     End If
                 Next
 
-                If czy_jest_odzakres = True Then
+                ' A "<" with fewer than 32 characters before it holds no settings frame.
+                If czy_jest_odzakres = True And indexjakijestodzakres > 32 Then
                     Dim odebrane_ustawienia As String
                     odebrane_ustawienia = Mid(RichTextBox2.Text, indexjakijestodzakres - 32, 32)
 
@@ -486,8 +489,9 @@ Partial Public Class Form1
                     End If
                 End If
                 ' The buffer is cleared after any "<" frame, matched or not, so the same frame is
-                ' not processed again on the next chunk.
-                RichTextBox2.Text = ""
+                ' not processed again on the next chunk. A drop-off confirmation stays for the
+                ' "DROPOF" check above, which shows Button86 when the next text arrives.
+                If RichTextBox2.Text <> "DROPOFF ACTIVATION CONFIRMED" Then RichTextBox2.Text = ""
             End If
             '---------------------------------------------------------------------------------------------------------------------------
         Catch ex As Exception

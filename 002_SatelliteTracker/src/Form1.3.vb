@@ -784,7 +784,7 @@ Partial Public Class Form1
         Label14.Visible = False
 
         For j = 0 To 31
-            ustawienia_bajty(i) = 32
+            ustawienia_bajty(j) = 32
         Next
 
         ' These defaults are the same bytes Button10 (4..6), Button23 (7..8), Button18 (9..10),

@@ -49,15 +49,14 @@ Partial Public Class Form1
     Friend WithEvents Label24 As System.Windows.Forms.Label
     Public WithEvents serialPort As System.IO.Ports.SerialPort
 
-    Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByVal ErrInfo As String = "") As Boolean
+    Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
-        Dim objReader As System.IO.StreamWriter
         Try
             ' An existing file at FullPath is overwritten. Any exception makes the function return
-            ' False.
-            objReader = New System.IO.StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            ' False, and the file is closed either way.
+            Using objReader As New System.IO.StreamWriter(FullPath)
+                objReader.Write(strData)
+            End Using
             bAns = True
         Catch Ex As Exception
             ErrInfo = Ex.Message
@@ -72,9 +71,9 @@ Partial Public Class Form1
 
         ' TextBox2 must hold at least three characters, or Chars throws. They overwrite settings
         ' bytes 1 to 3.
-        ustawienia_bajty(1) = AscW(TextBox2.Text.Chars(0))
-        ustawienia_bajty(2) = AscW(TextBox2.Text.Chars(1))
-        ustawienia_bajty(3) = AscW(TextBox2.Text.Chars(2))
+        ustawienia_bajty(1) = Asc(TextBox2.Text.Chars(0))
+        ustawienia_bajty(2) = Asc(TextBox2.Text.Chars(1))
+        ustawienia_bajty(3) = Asc(TextBox2.Text.Chars(2))
 
         ' Element 0 is not part of the string; bytes 1 to 27 give 27 characters.
         For a = 1 To 27
@@ -225,15 +224,14 @@ Partial Public Class Form1
             Try
                 ' Only the last four characters of each chunk are checked for the "+" end marker,
                 ' so the marker is caught even with a line ending after it. For a chunk under four
-                ' characters Mid gets a start below 1 and throws, and the empty Catch ends the
-                ' check there.
-                znak = Mid(str, Len(str) - 1, 1)
+                ' characters the start is kept at 1, as Mid allows no start below 1.
+                znak = Mid(str, Math.Max(Len(str) - 1, 1), 1)
                 If znak = "+" Then zlapany_koniec = True
 
-                znak = Mid(str, Len(str) - 2, 1)
+                znak = Mid(str, Math.Max(Len(str) - 2, 1), 1)
                 If znak = "+" Then zlapany_koniec = True
 
-                znak = Mid(str, Len(str) - 3, 1)
+                znak = Mid(str, Math.Max(Len(str) - 3, 1), 1)
                 If znak = "+" Then zlapany_koniec = True
 
                 znak = Mid(str, Len(str), 1)

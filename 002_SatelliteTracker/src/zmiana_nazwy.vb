@@ -9,9 +9,9 @@ Public Class zmiana_nazwy
         If TextBox2.Text.Length < 3 Then
             TextBox2.Text = "ANY"
         End If
-        ustawienia_bajty(1) = CByte(AscW(TextBox2.Text.Chars(0)))
-        ustawienia_bajty(2) = CByte(AscW(TextBox2.Text.Chars(1)))
-        ustawienia_bajty(3) = CByte(AscW(TextBox2.Text.Chars(2)))
+        ustawienia_bajty(1) = CByte(Asc(TextBox2.Text.Chars(0)))
+        ustawienia_bajty(2) = CByte(Asc(TextBox2.Text.Chars(1)))
+        ustawienia_bajty(3) = CByte(Asc(TextBox2.Text.Chars(2)))
 
         ' Index 0 is never sent. Indexes 1 to 27 become one character each, so the settings part
         ' is always 27 characters long.
@@ -318,6 +318,7 @@ Public Class zmiana_nazwy
         Catch ex As Exception
             MsgBox("Problem with serial port - check connections !")
             Me.Close()
+            Exit Sub
         End Try
         Button1.Visible = True
         ' This flag stays set from the send until Timer1 fires. Timer1 has no interval set, so it

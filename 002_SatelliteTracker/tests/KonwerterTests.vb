@@ -14,6 +14,7 @@ Public Class KonwerterTests
             "15122610405212345S01830500WP0107",
             "15122610505212345N01830500EP0112",
             "1512261050521234XN01830500EP0113",
+            "15122610505212345N01830500E001A7",
             "too short"})
         Dim konwerter As New RapidConverter.RapidConverter()
         konwerter.Konwertuj(log)

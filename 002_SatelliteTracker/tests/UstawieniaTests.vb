@@ -110,7 +110,46 @@ Public Class UstawieniaTests
             baza.Write("Logger nr 007 DROPOFF ACTIVATED" & vbCrLf)
             Assert.True(Czekaj(Function() f.Button86.Visible, 5))
             Assert.False(f.Button88.Visible)
+            ' The confirmation as a frame tagged DRO, then the next line from the base.
+            f.Button114.PerformClick()
+            Assert.False(f.Button86.Visible)
+            baza.Write("SSNDRO354010408001206181120ABC07<" & vbCrLf)
+            Czekaj(Function() False, 0.5)
+            baza.Write("Logger nr 007 is in range" & vbCrLf)
+            Assert.True(Czekaj(Function() f.Button86.Visible, 5))
         Finally
+            Zamknij(f)
+            baza.Close()
+            Zakoncz(socat)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ramka_po_NAME_CHANGED_jest_zdekodowana()
+        Dim socat = Para("/dev/ttyUSB81", "/tmp/h6-baza")
+        Dim baza As New SerialPort("/tmp/h6-baza", 38400, Parity.None, 8, StopBits.One)
+        baza.Open()
+        Dim f As Form1 = Nothing
+        Dim okno = SatelliteTracker.My.MyProject.Forms.zmiana_nazwy
+        Try
+            f = PolaczZBaza(baza)
+            f.Button56.PerformClick()
+            f.Button98.PerformClick()
+            okno.TextBox3.Text = "K" : okno.TextBox4.Text = "L" : okno.TextBox5.Text = "M"
+            okno.ComboBox1.SelectedItem = 7
+            okno.ComboBox2.SelectedItem = 9
+            okno.Button40.PerformClick()
+            Assert.StartsWith(">ANYKLM99", Odebrane(baza, 1))
+            ' "Waiting for transmision" lands past what the box holds after "NAME CHANGED ".
+            baza.Write("Logger nr 005 is in range" & vbCrLf & "Logger nr 006 is in range" & vbCrLf & "Waiting for transmision from logger nr 007" & vbCrLf)
+            Czekaj(Function() False, 0.5)
+            baza.Write("SSN015354010408001206181120KLM09<" & vbCrLf)
+            Czekaj(Function() False, 0.5)
+            baza.Write("SSN015354010408001206181120KLM09<" & vbCrLf)
+            Assert.True(Czekaj(Function() okno.BackColor = Color.Green, 5))
+            Assert.True(Czekaj(Function() f.txtDataReceived.Text.StartsWith("NAME CHANGED ") And f.txtDataReceived.Text.Contains("GRADIENT 3hPa"), 5), f.txtDataReceived.Text)
+        Finally
+            okno.Close()
             Zamknij(f)
             baza.Close()
             Zakoncz(socat)

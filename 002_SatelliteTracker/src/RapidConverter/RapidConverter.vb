@@ -100,8 +100,7 @@ Public Class RapidConverter
 		RekordGeogr.SurowaDlugosc = LinijkaLogu.Substring(18, 9)
 		RekordGeogr.SurowaSzerokosc = LinijkaLogu.Substring(10, 8)
 		RekordGeogr.DodatkowyParametr = LinijkaLogu.Substring(27, 3)
-		' Validation lets one non-digit through in this range. If that character falls in the id,
-		' Convert.ToInt32 throws and the whole conversion ends.
+		' Validation has made the id two digits.
 		IdModu = Convert.ToInt32(LinijkaLogu.Substring(30, 2))
 
 		WczytaneRekordy(IdModu).Add(RekordGeogr)
@@ -174,7 +173,10 @@ Public Class RapidConverter
 				Return False
 			End If
 		Next
-		' The five trailing characters may contain at most one non-digit.
+		' The five trailing characters may contain at most one non-digit, and not in the id.
+		If Char.IsDigit(SprawdzanaLinijka.Chars(30)) = False OrElse Char.IsDigit(SprawdzanaLinijka.Chars(31)) = False Then
+			Return False
+		End If
 		Dim IlePominietych As Integer = 0
 		For i As Integer = 27 To 31
 			If Char.IsDigit(SprawdzanaLinijka.Chars(i)) = False Then
