@@ -76,34 +76,25 @@ Public Class PobieranieTests
         End Using
     End Sub
 
-    ' The test plays the base up to the start of a download of its five records.
-    Private Function PobieranieZBaza(ByVal baza As IO.Ports.SerialPort) As Form1
-        Dim f = Otworz("/dev/ttyUSB77", folder)
-        baza.Write("?")
-        Assert.True(Czekaj(Function() Przyszlo(baza, "v"), 5))
-        baza.Write("vBASE 2018.12.07" & vbCrLf)
-        Assert.True(Czekaj(Function() f.Button33.Visible, 10), f.Label24.Text)
-        f.Button33.PerformClick()
-        Assert.True(Czekaj(Function() Przyszlo(baza, "i"), 5))
-        baza.Write("Number of Logs=5Since:20180601000000*" & vbCrLf)
-        Assert.True(Czekaj(Function() Przyszlo(baza, "r"), 5))
-        Assert.False(f.Enabled)
-        Return f
-    End Function
-
-    <Fact>
-    Public Sub Baza_ktora_milknie_w_polowie_daje_timeout_i_zostawia_to_co_przyszlo()
+    ' The test plays the base on /dev/ttyUSB77 up to the start of a download of its five records;
+    ' then test runs with the base's end and Form1, and all is closed after it.
+    Private Sub PobieranieZBaza(ByVal test As Action(Of IO.Ports.SerialPort, Form1))
         Dim socat = Para("/dev/ttyUSB77", "/tmp/pt5-baza")
         Dim f As Form1 = Nothing
         Try
             Using baza As New IO.Ports.SerialPort("/tmp/pt5-baza", 38400)
                 baza.Open()
-                f = PobieranieZBaza(baza)
-                baza.Write(od_kasowania(0) & vbLf & od_kasowania(1) & vbLf)
-                Assert.True(Czekaj(Function() JestKomunikat("Problem with download (timeout) - try again !!!"), 15), String.Join("|", Komunikaty))
-                Assert.Equal("Problem !", f.Label3.Text)
-                Assert.Equal(od_kasowania(0) & vbLf & od_kasowania(1) & vbLf, IO.File.ReadAllText(Plik("20180601000000"), Text.Encoding.Unicode))
-                Assert.True(Czekaj(Function() f.Enabled, 5))
+                f = Otworz("/dev/ttyUSB77", folder)
+                baza.Write("?")
+                Assert.True(Czekaj(Function() Przyszlo(baza, "v"), 5))
+                baza.Write("vBASE 2018.12.07" & vbCrLf)
+                Assert.True(Czekaj(Function() f.Button33.Visible, 10), f.Label24.Text)
+                f.Button33.PerformClick()
+                Assert.True(Czekaj(Function() Przyszlo(baza, "i"), 5))
+                baza.Write("Number of Logs=5Since:20180601000000*" & vbCrLf)
+                Assert.True(Czekaj(Function() Przyszlo(baza, "r"), 5))
+                Assert.False(f.Enabled)
+                test(baza, f)
             End Using
         Finally
             Zamknij(f)
@@ -112,23 +103,25 @@ Public Class PobieranieTests
     End Sub
 
     <Fact>
+    Public Sub Baza_ktora_milknie_w_polowie_daje_timeout_i_zostawia_to_co_przyszlo()
+        PobieranieZBaza(Sub(baza, f)
+                            baza.Write(od_kasowania(0) & vbLf & od_kasowania(1) & vbLf)
+                            Assert.True(Czekaj(Function() JestKomunikat("Problem with download (timeout) - try again !!!"), 15), String.Join("|", Komunikaty))
+                            Assert.Equal("Problem !", f.Label3.Text)
+                            Assert.Equal(od_kasowania(0) & vbLf & od_kasowania(1) & vbLf, IO.File.ReadAllText(Plik("20180601000000"), Text.Encoding.Unicode))
+                            Assert.True(Czekaj(Function() f.Enabled, 5))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Znak_konca_przyslany_sam_konczy_pobieranie_sukcesem()
-        Dim socat = Para("/dev/ttyUSB77", "/tmp/pt5-baza")
-        Dim f As Form1 = Nothing
-        Try
-            Using baza As New IO.Ports.SerialPort("/tmp/pt5-baza", 38400)
-                baza.Open()
-                f = PobieranieZBaza(baza)
-                baza.Write(String.Join(vbLf, od_kasowania) & vbLf)
-                Czekaj(Function() False, 0.5)
-                baza.Write("+")
-                Assert.True(Czekaj(Function() f.Label3.Text = "Succes:", 15), String.Join("|", Komunikaty))
-                Assert.True(Czekaj(Function() f.Enabled, 5))
-            End Using
-        Finally
-            Zamknij(f)
-            Zakoncz(socat)
-        End Try
+        PobieranieZBaza(Sub(baza, f)
+                            baza.Write(String.Join(vbLf, od_kasowania) & vbLf)
+                            Czekaj(Function() False, 0.5)
+                            baza.Write("+")
+                            Assert.True(Czekaj(Function() f.Label3.Text = "Succes:", 15), String.Join("|", Komunikaty))
+                            Assert.True(Czekaj(Function() f.Enabled, 5))
+                        End Sub)
     End Sub
 
     <Fact>
