@@ -22,8 +22,6 @@ Partial Public Class Form1
 
         '' definicja nazwy pliku
         Dim del As Char() = {"."c}
-        Dim pusty_tekst As String = ""
-        Dim numer_szukanego_fragmentu As Integer = 0
 
         Dim words As String() = nazwa_eksportowanego_pliku.Split(del)
 
@@ -165,10 +163,8 @@ Partial Public Class Form1
 
                 Dim VisitSite As New ProcessStartInfo()
                 VisitSite.FileName = "LoggerAnalyser.exe"
-                Dim arguments As String
                 ' Quoted so a path containing spaces reaches LoggerAnalyser as one argument.
-                arguments = """" + nazwa_eksportowanego_pliku + """"
-                VisitSite.Arguments = arguments
+                VisitSite.Arguments = """" + nazwa_eksportowanego_pliku + """"
 
                 ' If LoggerAnalyser.exe cannot be started, the error is swallowed and the download
                 ' still reports success.

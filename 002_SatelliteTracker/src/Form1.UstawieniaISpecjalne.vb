@@ -34,7 +34,6 @@ Partial Public Class Form1
 
         Dim currentTime As DateTime
         currentTime = DateAndTime.Now
-        Dim tempString As String
 
         Dim stringi(5) As String
         stringi(0) = currentTime.Year.ToString.PadLeft(4, "0")
@@ -44,8 +43,7 @@ Partial Public Class Form1
         stringi(4) = currentTime.Minute.ToString.PadLeft(2, "0")
         stringi(5) = currentTime.Second.ToString.PadLeft(2, "0")
 
-        tempString = String.Concat(stringi)
-        ZwrocCzasNiezaleznyOdNarodu = tempString
+        ZwrocCzasNiezaleznyOdNarodu = String.Concat(stringi)
 
     End Function
 
@@ -100,7 +98,6 @@ Partial Public Class Form1
         ' Stored as two ASCII digits in bytes 7 and 8: 7 gives 48,55 ("07") and 25 gives 50,53. A
         ' value of 100 or more keeps only its first two digits, so 123 gives "12".
         tmp = Val(TextBox1.Text)
-        Dim czy_robimy_zmiane_numeru As Boolean = robimy_zmiane_numeru
         If tmp >= 10 Then
             ustawienia_bajty(7) = Asc(Mid(tmp.ToString, 1, 1))
             ustawienia_bajty(8) = Asc(Mid(tmp.ToString, 2, 1))
@@ -119,9 +116,7 @@ Partial Public Class Form1
 
     Private Sub Button38_Click(sender As System.Object, e As System.EventArgs) Handles Button38.Click 'reset memory
 
-        Dim cos As MsgBoxResult
-        cos = MsgBox("Are you sure ???", MsgBoxStyle.OkCancel, "All settings in queue will be erased")
-        If cos = MsgBoxResult.Cancel Then Exit Sub
+        If MsgBox("Are you sure ???", MsgBoxStyle.OkCancel, "All settings in queue will be erased") = MsgBoxResult.Cancel Then Exit Sub
 
         Dim outString As String
 

@@ -25,7 +25,7 @@ Public Class settings_decoder
         Else
             ' Values of 50 and up encode a light sensor level as the value minus 50. For example,
             ' "63" gives level 13.
-            Dim licznik As Integer = CInt(Val(Mid(odebrane_ustawienia, 18, 2)))
+            Dim licznik As Integer = Val(Mid(odebrane_ustawienia, 18, 2))
             licznik -= 50
 
             decode_ustawienia = decode_ustawienia & "Contolled by light sensor , level =  " & licznik.ToString & (Chr(10))

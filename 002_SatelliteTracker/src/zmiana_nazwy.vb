@@ -9,9 +9,9 @@ Public Class zmiana_nazwy
         If TextBox2.Text.Length < 3 Then
             TextBox2.Text = "ANY"
         End If
-        ustawienia_bajty(1) = CByte(Asc(TextBox2.Text.Chars(0)))
-        ustawienia_bajty(2) = CByte(Asc(TextBox2.Text.Chars(1)))
-        ustawienia_bajty(3) = CByte(Asc(TextBox2.Text.Chars(2)))
+        ustawienia_bajty(1) = Asc(TextBox2.Text.Chars(0))
+        ustawienia_bajty(2) = Asc(TextBox2.Text.Chars(1))
+        ustawienia_bajty(3) = Asc(TextBox2.Text.Chars(2))
 
         ' Index 0 is never sent. Indexes 1 to 27 become one character each, so the settings part
         ' is always 27 characters long.
@@ -241,29 +241,29 @@ Public Class zmiana_nazwy
 
         GroupBox11.Visible = True
         ' Asc takes the first character of each box, which becomes bytes 4 to 6 of the packet.
-        ustawienia_bajty(4) = CByte(Asc(TextBox3.Text))
-        ustawienia_bajty(5) = CByte(Asc(TextBox4.Text))
-        ustawienia_bajty(6) = CByte(Asc(TextBox5.Text))
+        ustawienia_bajty(4) = Asc(TextBox3.Text)
+        ustawienia_bajty(5) = Asc(TextBox4.Text)
+        ustawienia_bajty(6) = Asc(TextBox5.Text)
         start_number = Val(ComboBox1.Text)
         ' The start number becomes two ASCII digits in bytes 20 and 21. For example, 25 gives
         ' '2','5' and 7 gives '0','7' (48, 55). Non-numeric text is read as 0 and gives "00".
         If start_number >= 10 Then
-            ustawienia_bajty(20) = CByte(Asc(Mid(start_number.ToString(), 1, 1)))
-            ustawienia_bajty(21) = CByte(Asc(Mid(start_number.ToString(), 2, 1)))
+            ustawienia_bajty(20) = Asc(Mid(start_number.ToString(), 1, 1))
+            ustawienia_bajty(21) = Asc(Mid(start_number.ToString(), 2, 1))
         End If
         If start_number < 10 Then
             ustawienia_bajty(20) = 48
-            ustawienia_bajty(21) = CByte(Asc(Mid(start_number.ToString(), 1, 1)))
+            ustawienia_bajty(21) = Asc(Mid(start_number.ToString(), 1, 1))
         End If
 
         end_number = Val(ComboBox2.Text)
         If end_number >= 10 Then
-            ustawienia_bajty(22) = CByte(Asc(Mid(end_number.ToString(), 1, 1)))
-            ustawienia_bajty(23) = CByte(Asc(Mid(end_number.ToString(), 2, 1)))
+            ustawienia_bajty(22) = Asc(Mid(end_number.ToString(), 1, 1))
+            ustawienia_bajty(23) = Asc(Mid(end_number.ToString(), 2, 1))
         End If
         If end_number < 10 Then
             ustawienia_bajty(22) = 48
-            ustawienia_bajty(23) = CByte(Asc(Mid(end_number.ToString(), 1, 1)))
+            ustawienia_bajty(23) = Asc(Mid(end_number.ToString(), 1, 1))
         End If
 
         ustawione(6) = 1
@@ -276,9 +276,6 @@ Public Class zmiana_nazwy
         ' Bytes 7 and 8 are always sent as '9'.
         ustawienia_bajty(7) = Asc("9")
         ustawienia_bajty(8) = Asc("9")
-
-        Dim poczatek As Integer
-        poczatek = 0
 
         ' ComboBox3 is hidden and only filled when an item is picked in ComboBox1, so text typed
         ' into ComboBox1 leaves it empty and stops the rename here.
