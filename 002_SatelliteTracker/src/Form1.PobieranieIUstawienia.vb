@@ -161,15 +161,15 @@ Partial Public Class Form1
                 Label3.Text = "Succes:"
                 ' Запускаем  LoggerAnalyser 
 
-                Dim VisitSite As New ProcessStartInfo()
-                VisitSite.FileName = "LoggerAnalyser.exe"
+                Dim uruchomienie_analizera As New ProcessStartInfo()
+                uruchomienie_analizera.FileName = "LoggerAnalyser.exe"
                 ' Quoted so a path containing spaces reaches LoggerAnalyser as one argument.
-                VisitSite.Arguments = """" + nazwa_eksportowanego_pliku + """"
+                uruchomienie_analizera.Arguments = """" + nazwa_eksportowanego_pliku + """"
 
                 ' If LoggerAnalyser.exe cannot be started, the error is swallowed and the download
                 ' still reports success.
                 Try
-                    Process.Start(VisitSite)
+                    Process.Start(uruchomienie_analizera)
 
                 Catch ex As Exception
 

@@ -11,164 +11,164 @@ Partial Public Class Form1
     ''' </summary>
     Sub zapisz_new_settingsy(ByVal odebrane_ustawienia As String, ByVal odebrane As Boolean)
 
-        Dim test As String = ""
+        Dim opis_ustawien As String = ""
 
-        test = "Actual settings Loger: "
-        test = test & nazwa_loggera & vbLf
-        test = test & "Actual for:  " & Date.Now.ToString & vbLf
+        opis_ustawien = "Actual settings Loger: "
+        opis_ustawien = opis_ustawien & nazwa_loggera & vbLf
+        opis_ustawien = opis_ustawien & "Actual for:  " & Date.Now.ToString & vbLf
 
-        test = test & "GPS interval [minutes] =  " & Mid(odebrane_ustawienia, 4, 3) & vbLf
+        opis_ustawien = opis_ustawien & "GPS interval [minutes] =  " & Mid(odebrane_ustawienia, 4, 3) & vbLf
 
         If Mid(odebrane_ustawienia, 7, 2) = "01" Then
-            test = test & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
-            test = test & "CONTROLLED BY MOVEMENT = NO  " & vbLf
+            opis_ustawien = opis_ustawien & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
+            opis_ustawien = opis_ustawien & "CONTROLLED BY MOVEMENT = NO  " & vbLf
         End If
         If Mid(odebrane_ustawienia, 7, 2) = "03" Then
-            test = test & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
-            test = test & "CONTROLLED BY MOVEMENT = NO  " & vbLf
+            opis_ustawien = opis_ustawien & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
+            opis_ustawien = opis_ustawien & "CONTROLLED BY MOVEMENT = NO  " & vbLf
         End If
         If Mid(odebrane_ustawienia, 7, 2) = "06" Then
-            test = test & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
-            test = test & "CONTROLLED BY MOVEMENT = NO  " & vbLf
+            opis_ustawien = opis_ustawien & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
+            opis_ustawien = opis_ustawien & "CONTROLLED BY MOVEMENT = NO  " & vbLf
         End If
         If Mid(odebrane_ustawienia, 7, 2) = "09" Then
-            test = test & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
-            test = test & "CONTROLLED BY MOVEMENT = NO  " & vbLf
+            opis_ustawien = opis_ustawien & "Number of skipped positions =  " & Mid(odebrane_ustawienia, 7, 2) & vbLf
+            opis_ustawien = opis_ustawien & "CONTROLLED BY MOVEMENT = NO  " & vbLf
         End If
 
         ' A first digit other than "0" means movement control. Digit 7 gives seconds and digit 8
         ' gives tens of percent, e.g. "35" gives Scan time=3s and Sensitivity=50%. Codes starting
         ' with "0" only reach the skip-count branches above.
         If Mid(odebrane_ustawienia, 7, 1) <> "0" Then
-            test = test & "Number of skipped positions =1  " & vbLf
-            test = test & "CREX CONTROLLED BY MOVEMENT !!!  " & vbLf
-            test = test & "Scan time=" & Mid(odebrane_ustawienia, 7, 1) & "s" & vbLf
-            test = test & "Sensitivity=" & Mid(odebrane_ustawienia, 8, 1) & "0%" & vbLf
+            opis_ustawien = opis_ustawien & "Number of skipped positions =1  " & vbLf
+            opis_ustawien = opis_ustawien & "CREX CONTROLLED BY MOVEMENT !!!  " & vbLf
+            opis_ustawien = opis_ustawien & "Scan time=" & Mid(odebrane_ustawienia, 7, 1) & "s" & vbLf
+            opis_ustawien = opis_ustawien & "Sensitivity=" & Mid(odebrane_ustawienia, 8, 1) & "0%" & vbLf
 
         End If
 
-        test = test & "Radio activity interval  [minutes] =  " & Mid(odebrane_ustawienia, 11, 2) & vbLf
-        test = test & "GPS work time limit [seconds] =  " & Mid(odebrane_ustawienia, 13, 2) & vbLf
+        opis_ustawien = opis_ustawien & "Radio activity interval  [minutes] =  " & Mid(odebrane_ustawienia, 11, 2) & vbLf
+        opis_ustawien = opis_ustawien & "GPS work time limit [seconds] =  " & Mid(odebrane_ustawienia, 13, 2) & vbLf
         ' Values from 50 up encode a light-sensor level as value minus 50, e.g. "57" gives level
         ' 7. Values below 50 are a start delay in hours.
         If Val(Mid(odebrane_ustawienia, 18, 2)) < 50 Then
-            test = test & "Mission start delay [hours] =  " & Mid(odebrane_ustawienia, 18, 2) & vbLf
+            opis_ustawien = opis_ustawien & "Mission start delay [hours] =  " & Mid(odebrane_ustawienia, 18, 2) & vbLf
         Else
             Dim level As Integer = Val(Mid(odebrane_ustawienia, 18, 2))
             level = level - 50
-            test = test & "Contolled by light sensor , level =  " & level.ToString & vbLf
+            opis_ustawien = opis_ustawien & "Contolled by light sensor , level =  " & level.ToString & vbLf
         End If
-        test = test & "Work hours [UTC] ON =  " & Mid(odebrane_ustawienia, 20, 2) & vbLf
-        test = test & "Work hours [UTC] OFF =  " & Mid(odebrane_ustawienia, 22, 2) & vbLf
+        opis_ustawien = opis_ustawien & "Work hours [UTC] ON =  " & Mid(odebrane_ustawienia, 20, 2) & vbLf
+        opis_ustawien = opis_ustawien & "Work hours [UTC] OFF =  " & Mid(odebrane_ustawienia, 22, 2) & vbLf
 
-        If Mid(odebrane_ustawienia, 24, 1) = "1" Then test = test & "Logger stopped in base range = YES  " & vbLf Else test = test & "Logger stopped in base range = NO" & vbLf
-        If Mid(odebrane_ustawienia, 25, 1) = "1" Then test = test & "Additional info in logs = Altitude  " & vbLf Else test = test & "Additional info in logs = Speed  " & vbLf
+        If Mid(odebrane_ustawienia, 24, 1) = "1" Then opis_ustawien = opis_ustawien & "Logger stopped in base range = YES  " & vbLf Else opis_ustawien = opis_ustawien & "Logger stopped in base range = NO" & vbLf
+        If Mid(odebrane_ustawienia, 25, 1) = "1" Then opis_ustawien = opis_ustawien & "Additional info in logs = Altitude  " & vbLf Else opis_ustawien = opis_ustawien & "Additional info in logs = Speed  " & vbLf
 
         If Mid(odebrane_ustawienia, 26, 1) = "1" Then
-            test = test & "GPS Burst mode active = NO" & vbLf
-            test = test & "Number of positions taken at once = 1" & vbLf
+            opis_ustawien = opis_ustawien & "GPS Burst mode active = NO" & vbLf
+            opis_ustawien = opis_ustawien & "Number of positions taken at once = 1" & vbLf
         End If
         If Mid(odebrane_ustawienia, 26, 1) = "2" Then
-            test = test & "GPS Burst mode active = YES 60/1" & vbLf
-            test = test & "Number of positions taken at once = 1" & vbLf
+            opis_ustawien = opis_ustawien & "GPS Burst mode active = YES 60/1" & vbLf
+            opis_ustawien = opis_ustawien & "Number of positions taken at once = 1" & vbLf
         End If
         If Mid(odebrane_ustawienia, 26, 1) = "3" Then
-            test = test & "GPS Burst mode active = YES 30/2" & vbLf
-            test = test & "Number of positions taken at once = 1" & vbLf
+            opis_ustawien = opis_ustawien & "GPS Burst mode active = YES 30/2" & vbLf
+            opis_ustawien = opis_ustawien & "Number of positions taken at once = 1" & vbLf
         End If
         If Mid(odebrane_ustawienia, 26, 1) = "4" Then
-            test = test & "GPS Burst mode active = YES 15/4" & vbLf
-            test = test & "Number of positions taken at once = 1" & vbLf
+            opis_ustawien = opis_ustawien & "GPS Burst mode active = YES 15/4" & vbLf
+            opis_ustawien = opis_ustawien & "Number of positions taken at once = 1" & vbLf
         End If
         If Mid(odebrane_ustawienia, 26, 1) = "5" Then
-            test = test & "GPS Burst mode active = YES 4/15" & vbLf
-            test = test & "Number of positions taken at once = 1" & vbLf
+            opis_ustawien = opis_ustawien & "GPS Burst mode active = YES 4/15" & vbLf
+            opis_ustawien = opis_ustawien & "Number of positions taken at once = 1" & vbLf
         End If
 
-        If Mid(odebrane_ustawienia, 27, 1) = "0" Then test = test & "Telemetry activation = NO  " & vbLf
-        If Mid(odebrane_ustawienia, 27, 1) = "1" Then test = test & "Telemetry activation = YES  " & vbLf
-        If Mid(odebrane_ustawienia, 27, 1) = "2" Then test = test & "Telemetry activation = AUTO  " & vbLf
+        If Mid(odebrane_ustawienia, 27, 1) = "0" Then opis_ustawien = opis_ustawien & "Telemetry activation = NO  " & vbLf
+        If Mid(odebrane_ustawienia, 27, 1) = "1" Then opis_ustawien = opis_ustawien & "Telemetry activation = YES  " & vbLf
+        If Mid(odebrane_ustawienia, 27, 1) = "2" Then opis_ustawien = opis_ustawien & "Telemetry activation = AUTO  " & vbLf
 
         If Mid(odebrane_ustawienia, 9, 2) = "20" Then
-            test = test & "Diving sensor sensitivity = LOW " & vbLf
+            opis_ustawien = opis_ustawien & "Diving sensor sensitivity = LOW " & vbLf
         End If
         If Mid(odebrane_ustawienia, 9, 2) = "40" Then
-            test = test & "Diving sensor sensitivity = MEDIUM " & vbLf
+            opis_ustawien = opis_ustawien & "Diving sensor sensitivity = MEDIUM " & vbLf
         End If
         If Mid(odebrane_ustawienia, 9, 2) = "80" Then
-            test = test & "Diving sensor sensitivity = HIGH " & vbLf
+            opis_ustawien = opis_ustawien & "Diving sensor sensitivity = HIGH " & vbLf
         End If
         If Mid(odebrane_ustawienia, 15, 1) = "0" Then
-            test = test & "Diving sensor active = NO  " & vbLf
+            opis_ustawien = opis_ustawien & "Diving sensor active = NO  " & vbLf
         Else
             If Mid(odebrane_ustawienia, 15, 1) = "1" Then
-                test = test & "Diving sensor active = YES  " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES  " & vbLf
             End If
 
             If Mid(odebrane_ustawienia, 15, 1) = "2" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "3" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: NO GRADIENT " & vbLf
-                test = test & "Water pressure registration: INTERVAL 1s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: NO GRADIENT " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 1s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "4" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: NO GRADIENT " & vbLf
-                test = test & "Water pressure registration: INTERVAL 2s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: NO GRADIENT " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 2s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "5" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: NO GRADIENT " & vbLf
-                test = test & "Water pressure registration: INTERVAL 4s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: NO GRADIENT " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 4s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "6" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: NO GRADIENT " & vbLf
-                test = test & "Water pressure registration: INTERVAL 5s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: NO GRADIENT " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 5s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "7" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: GRADIENT 3hPa " & vbLf
-                test = test & "Water pressure registration: INTERVAL 1s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: GRADIENT 3hPa " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 1s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "8" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: GRADIENT 3hPa " & vbLf
-                test = test & "Water pressure registration: INTERVAL 2s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: GRADIENT 3hPa " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 2s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "9" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: GRADIENT 3hPa " & vbLf
-                test = test & "Water pressure registration: INTERVAL 4s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: GRADIENT 3hPa " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 4s " & vbLf
             End If
             If Mid(odebrane_ustawienia, 15, 1) = "A" Then
-                test = test & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
-                test = test & "Water pressure registration: GRADIENT 3hPa " & vbLf
-                test = test & "Water pressure registration: INTERVAL 5s " & vbLf
+                opis_ustawien = opis_ustawien & "Diving sensor active = YES AND REGISTERS ALL DIVINGS " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: GRADIENT 3hPa " & vbLf
+                opis_ustawien = opis_ustawien & "Water pressure registration: INTERVAL 5s " & vbLf
             End If
 
             '--- After immersion= -------
             If Mid(odebrane_ustawienia, 16, 1) = "0" And Mid(odebrane_ustawienia, 17, 1) = "0" Then
-                test = test & "After immersion = CANCELED  " & vbLf
+                opis_ustawien = opis_ustawien & "After immersion = CANCELED  " & vbLf
             Else
                 If Mid(odebrane_ustawienia, 16, 1) = "1" Then
-                    test = test & "After immersion = NO REACTION  " & vbLf
+                    opis_ustawien = opis_ustawien & "After immersion = NO REACTION  " & vbLf
                 End If
 
                 If Mid(odebrane_ustawienia, 17, 1) = "1" Then
-                    test = test & "After immersion = FROZEN  " & vbLf
+                    opis_ustawien = opis_ustawien & "After immersion = FROZEN  " & vbLf
                 End If
 
             End If
         End If
 
-        txtDataReceived.Text = txtDataReceived.Text + test
+        txtDataReceived.Text = txtDataReceived.Text + opis_ustawien
         ' The "is in range" search restarts at the beginning of the text box.
         OstatniaPozycjaIsInRangeWLewymTextBoxie = -1
 
-        RichTextBox1.Text = RichTextBox1.Text + test
+        RichTextBox1.Text = RichTextBox1.Text + opis_ustawien
         If przewijaj_okno_podgladu Then RichTextBox1.ScrollToCaret()
 
     End Sub

@@ -749,10 +749,10 @@ Partial Public Class Form1
                 MsgBox("Done.", MsgBoxStyle.Information)
                 Dim prosess = New ProcessStartInfo("explorer")
                 ' OpenFileDialog returns a full path; explorer opens its folder.
-                Dim s = IO.Path.GetDirectoryName(openFile.FileName)
+                Dim folder = IO.Path.GetDirectoryName(openFile.FileName)
                 ' The folder is quoted so that a path containing spaces reaches explorer as one
                 ' argument.
-                prosess.Arguments = """" & s & """"
+                prosess.Arguments = """" & folder & """"
                 Process.Start(prosess)
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical)

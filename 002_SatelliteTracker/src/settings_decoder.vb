@@ -25,10 +25,10 @@ Public Class settings_decoder
         Else
             ' Values of 50 and up encode a light sensor level as the value minus 50. For example,
             ' "63" gives level 13.
-            Dim licznik As Integer = Val(Mid(odebrane_ustawienia, 18, 2))
-            licznik -= 50
+            Dim level As Integer = Val(Mid(odebrane_ustawienia, 18, 2))
+            level -= 50
 
-            decode_ustawienia = decode_ustawienia & "Contolled by light sensor , level =  " & licznik.ToString & (Chr(10))
+            decode_ustawienia = decode_ustawienia & "Contolled by light sensor , level =  " & level.ToString & (Chr(10))
         End If
 
 

@@ -23,7 +23,7 @@ Public Class zmiana_nazwy
 
 
     Private Sub Button40_Click(sender As System.Object, e As System.EventArgs) Handles Button40.Click
-        Dim tekst_so As String
+        Dim id_do_wyslania As String
         Dim start_number As Integer
         Dim end_number As Integer
         Dim wyslij As String
@@ -285,9 +285,9 @@ Public Class zmiana_nazwy
         End If
         ' The logger number is padded to two characters, so "5" is sent as "05".
         If (Val(ComboBox3.Text) < 10) Then
-            tekst_so = "0" + ComboBox3.Text
+            id_do_wyslania = "0" + ComboBox3.Text
         Else
-            tekst_so = ComboBox3.Text
+            id_do_wyslania = ComboBox3.Text
         End If
 
         ' This is the new name plus the two-digit end number. For example, ABC with end number 7
@@ -309,7 +309,7 @@ Public Class zmiana_nazwy
         Form1.txtDataReceived.Text = ""
         ' The packet is ">" plus the 27 settings characters, the two-digit logger number, two
         ' spaces and "<": 33 characters in all.
-        wyslij = ">" + daj_stringustawien() + tekst_so + "  <"
+        wyslij = ">" + daj_stringustawien() + id_do_wyslania + "  <"
         Try
             Form1.serialPort.Write(wyslij)
         Catch ex As Exception
