@@ -3,8 +3,6 @@ Imports System.Text
 Imports System.IO
 
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
     ''' <summary>
     ''' Starts a download into a file named after AktualnaDataUsuniecia inside the folder for that
     ''' date. The folder is created first if needed.

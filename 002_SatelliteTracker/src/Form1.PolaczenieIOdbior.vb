@@ -1,8 +1,6 @@
 Imports System.IO.Ports
 
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
     ''' <summary>
     ''' Decodes a settings block by fixed 1-based positions. Positions 4-6 hold the GPS interval and
     ''' 7-8 movement or skip. 9-10 hold diving sensitivity, 11-12 radio interval, 13-14 GPS limit

@@ -1,18 +1,16 @@
 Partial Public Class Form1
-    Inherits System.Windows.Forms.Form
-
     Private Sub wyslij_poleceni_kasowana_bazy()
 
-        Dim tmp_czas As String
+        Dim ramka_kasowania As String
         ' The frame is ">*", a 14-character timestamp, 14 dashes, then "t". Keep the field widths
         ' fixed, since each part sits at a set offset in the string.
-        tmp_czas = ">" & "*" & ZwrocCzasNiezaleznyOdNarodu() & "--------------" & "t"
+        ramka_kasowania = ">" & "*" & ZwrocCzasNiezaleznyOdNarodu() & "--------------" & "t"
 
         Try
 
             ' Any write failure shows the message and then End stops the whole program, so Timer3
             ' is never started.
-            serialPort.Write(tmp_czas)
+            serialPort.Write(ramka_kasowania)
         Catch ex As Exception
 
             MsgBox("Problem with serial port - check connections !")

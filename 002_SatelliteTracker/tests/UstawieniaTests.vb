@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports SatelliteTracker
 
-' Programming a logger's settings, renaming a logger, and the drop-off query (issue 6).
+' Programming a logger's settings, renaming a logger, and the drop-off query.
 Public Class UstawieniaTests
 
     ' The test plays the base on /dev/ttyUSB81: its ready status, then the version it is asked for;
