@@ -428,6 +428,8 @@ Public Class Form1
                 If Not rs_port_new.IsOpen Then Exit Sub
                 przeznaczenie_pliku = 3
                 automatyczne_prgramowanie()
+                ' The port list can change during the upload, so the loop does not go on with it.
+                Exit Sub
             End If
 
         Next

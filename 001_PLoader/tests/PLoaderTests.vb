@@ -124,4 +124,24 @@ Public Class PLoaderTests
             Try : rs_port_new.Close() : Catch : End Try
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Baza_odlaczona_w_trakcie_wgrywania_konczy_sie_komunikatem_Transmissin_problem()
+        ' Mono lists the newest port first, so the base comes before the port present at start-up.
+        Dim inny = Para("/dev/ttyUSB63", "/tmp/test-ploader-inny")
+        rs_problem = False
+        Dim f As New Form1
+        f.Show()
+        Dim baza As New StandIn("/dev/ttyUSB64", "firmware", IO.Path.GetTempFileName())
+        ' The upload holds this thread, so the base is unplugged from another.
+        Dim odlaczenie = Task.Run(Sub()
+                                      Threading.SpinWait.SpinUntil(Function() baza.Konsola().Contains("bootloader started"), 20000)
+                                      baza.Dispose()
+                                  End Sub)
+        Try
+            Assert.True(Czekaj(Function() JestKomunikat("Transmissin problem !"), 30), String.Join(" | ", Komunikaty))
+        Finally
+            odlaczenie.Wait() : f.Close() : rs_port_new.Close() : Zakoncz(inny) : rs_problem = False
+        End Try
+    End Sub
 End Class
