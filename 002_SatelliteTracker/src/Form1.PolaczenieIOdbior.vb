@@ -219,8 +219,10 @@ Partial Public Class Form1
 
         ' ReadExisting returns whatever has arrived so far, and one message can span several
         ' calls. RichTextBox2 and string_odebrany therefore accumulate text until a complete frame
-        ' is recognised.
-        Dim dane As String = serialPort.ReadExisting()
+        ' is recognised. Mono's ReadExisting waits for a byte when none is buffered (the port may
+        ' have been switched since the call was asked for), so nothing is read then.
+        Dim dane As String = ""
+        If serialPort.BytesToRead > 0 Then dane = serialPort.ReadExisting()
 
 
         If dane.Contains("vBASE") Then

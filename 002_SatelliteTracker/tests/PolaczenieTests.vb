@@ -106,4 +106,31 @@ Public Class PolaczenieTests
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Odczyt_bez_bajtow_w_buforze_nie_czeka_na_nastepny_bajt()
+        ' As when the port is switched while the port thread's Invoke waits: updateTextBox is
+        ' called for the new, silent port with nothing buffered.
+        Dim socat = Para("/dev/ttyUSB72", "/tmp/pt4-cicha-baza")
+        Dim f As Form1 = Nothing
+        Try
+            f = Otworz("/dev/ttyUSB72")
+            Using cichy As New IO.Ports.SerialPort("/tmp/pt4-cicha-baza", 38400)
+                cichy.Open()
+                Dim wrocil As Boolean = False
+                ' Only a call still waiting after 5 s gets a byte, so the test ends either way.
+                Dim bajt = Task.Run(Function()
+                                        If Threading.SpinWait.SpinUntil(Function() wrocil, 5000) Then Return False
+                                        cichy.Write("?")
+                                        Return True
+                                    End Function)
+                f.txtDataReceived.Invoke(oka)
+                wrocil = True
+                Assert.False(bajt.Result, "updateTextBox waited for a byte on a silent port")
+            End Using
+        Finally
+            Zamknij(f)
+            Zakoncz(socat)
+        End Try
+    End Sub
 End Class
